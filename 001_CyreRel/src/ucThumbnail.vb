@@ -440,7 +440,7 @@ Public Class ucThumbnail
     Private Function GetStringMatchPercent(ByVal WortBase As String, ByVal Wort As String) As Integer
         If WortBase Is Nothing And Wort Is Nothing Then Return 100
         If WortBase Is Nothing Or Wort Is Nothing Then Return 0
-        Dim m As Integer = Math.Max(WortBase.Length, Wort.Length)
+        Dim m As Integer = System.Math.Max(WortBase.Length, Wort.Length)
         Dim Percent As Integer = 0
 
         If WortBase.ToLower().Contains(Wort.ToLower) Then Percent = Wort.Length / m * 100

@@ -132,7 +132,7 @@ Namespace My.Resources
         '''<summary>
         '''  Sucht eine lokalisierte Ressource vom Typ System.Drawing.Bitmap.
         '''</summary>
-        Friend ReadOnly Property Style_Recal_Logoschrift() As System.Drawing.Bitmap
+        Friend ReadOnly Property Style_Ixvetia_Logoschrift() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Style_Recal_Logoschrift", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
