@@ -4,11 +4,6 @@
 ''' Each program's main form comes from its start (My.Application's OnCreateMainForm) and shows.
 ''' </summary>
 Public Class StartTests
-    Private Shared Function MainFormOf(ByVal App As Object) As Form
-        CallPrivate(App, "OnCreateMainForm")
-        Return CType(App.GetType.GetProperty("MainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(App), Form)
-    End Function
-
     <Fact>
     Public Sub CyreRelShowsItsMainFormWithTheCameraStandIn()
         UiThread.Run(Sub()

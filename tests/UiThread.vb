@@ -59,6 +59,44 @@ Public Module UiThread
         Return fi.GetValue(Obj)
     End Function
 
+    ''' <summary>
+    ''' The main form that a program's start (My.Application's OnCreateMainForm) makes.
+    ''' </summary>
+    Public Function MainFormOf(ByVal App As Object) As Form
+        CallPrivate(App, "OnCreateMainForm")
+        Return CType(App.GetType.GetProperty("MainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(App), Form)
+    End Function
+
+    ''' <summary>
+    ''' Clicks the button named ButtonText in the next message box or dialog that opens.
+    ''' </summary>
+    Public Sub AnswerNextDialog(ByVal ButtonText As String)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.Modal Then
+                                       For Each b As Button In ButtonsOf(f)
+                                           If b.Text.Replace("&", "") = ButtonText Then
+                                               t.Stop()
+                                               b.PerformClick()
+                                               Exit Sub
+                                           End If
+                                       Next
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Function ButtonsOf(ByVal c As Control) As List(Of Button)
+        Dim Result As New List(Of Button)
+        For Each child As Control In c.Controls
+            If TypeOf child Is Button Then Result.Add(CType(child, Button))
+            Result.AddRange(ButtonsOf(child))
+        Next
+        Return Result
+    End Function
+
     Public Function CallPrivate(ByVal Obj As Object, ByVal Name As String, ParamArray Args() As Object) As Object
         Return Obj.GetType.GetMethod(Name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public, Nothing, Array.ConvertAll(Args, Function(a) a.GetType), Nothing).Invoke(Obj, Args)
     End Function
