@@ -20,7 +20,7 @@ Public Class ExifWorks
     Public Sub New(ByVal FileName As String)
         _FileName = FileName
         Try
-            _Image = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(FileName)))
+            _Image = Image.FromFile(FileName)
         Catch ex As Exception
             _Image = Nothing
         End Try

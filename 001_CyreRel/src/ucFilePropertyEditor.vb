@@ -282,9 +282,9 @@ Public Class ucFilePropertyEditor
     End Sub
 
     Private Sub Initialize()
-        ' When Debugger.IsLogging is false, _Init stays NotInitialized, so every read and write
+        ' While the control is being designed, _Init stays NotInitialized, so every read and write
         ' returns -99999 and TimerRefreshPinState never applies a pin state.
-        If Not Debugger.IsLogging Then
+        If System.ComponentModel.LicenseManager.UsageMode = System.ComponentModel.LicenseUsageMode.Designtime Then
             tsTitle.Text = tsTitle.Text & " IDE"
             Exit Sub
         End If
