@@ -68,16 +68,20 @@ Public Module UiThread
     End Function
 
     ''' <summary>
-    ''' Clicks the button named ButtonText in the next message box or dialog that opens.
+    ''' Answers the next message boxes or dialogs that open, one a button text, in their order.
     ''' </summary>
-    Public Sub AnswerNextDialog(ByVal ButtonText As String)
+    Public Sub AnswerDialogs(ParamArray ButtonTexts() As String)
+        Dim Answers As New Queue(Of String)(ButtonTexts)
+        Dim Answered As New List(Of Form)
         Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If f.Modal Then
+                                   If f.Modal AndAlso f.Visible AndAlso Not Answered.Contains(f) Then
                                        For Each b As Button In ButtonsOf(f)
-                                           If b.Text.Replace("&", "") = ButtonText Then
-                                               t.Stop()
+                                           If b.Text.Replace("&", "") = Answers.Peek Then
+                                               Answered.Add(f)
+                                               Answers.Dequeue()
+                                               If Answers.Count = 0 Then t.Stop()
                                                b.PerformClick()
                                                Exit Sub
                                            End If

@@ -231,7 +231,8 @@ Public Class frmGlobalAbout
     End Sub
 
     Private Sub frmTbeAbout_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
-
+        ' The background moves only while the box is shown.
+        TimerDraw.Enabled = Visible
     End Sub
 
     Private Sub btnScreenshot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScreenshot.Click

@@ -4,7 +4,7 @@ Public Class frmKeyHook
     Public lParamVkCode%
 
     Private Sub frmKeyHook_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If Me.Visible = False Then
+        If Me.Visible = True Then
             e.Cancel = True
             Me.Visible = False
         End If

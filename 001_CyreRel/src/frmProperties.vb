@@ -41,7 +41,7 @@ Public Class frmProperties
         SaveSetting(My.Application.Info.ProductName, "Properties", "UseBuzzer", chkBuzzer.Checked)
     End Sub
 
-    Private Sub btnBuzzerSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnBuzzerSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBuzzerSettings.Click
         RaiseEvent ExecuteCommand("ShowBuzzer", Nothing)
 
     End Sub
