@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Builds both programs, the stand-ins and the tests, then runs the tests under mono and Xvfb.
+# Builds both programs, the stand-ins and the tests, then runs the tests under mono and an Xvfb display of its own.
 set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/Tests.vbproj
@@ -11,4 +11,9 @@ cd tests/bin/Debug/net48
 cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/. runner/
 sed -i 's#<runtime>#<runtime><legacyUnhandledExceptionPolicy enabled="1" />#' runner/xunit.console.exe.config
 runner=runner/xunit.console.exe
-xvfb-run -a -s "-screen 0 1280x1024x24" mono --debug "$runner" Tests.dll -noshadow "$@"
+# An X server of its own, on the first free display, up before the tests start.
+n=100; while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfb=$!
+trap 'kill $xvfb' EXIT
+for i in $(seq 100); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.1; done
+DISPLAY=:$n mono --debug "$runner" Tests.dll -noshadow "$@"
