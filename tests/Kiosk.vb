@@ -6,12 +6,18 @@ Imports TB_Interface.clsInterfaces
 ''' connects the camera stand-in and sets it playing, as the rest of TimerStart_Tick does.
 ''' </summary>
 Public Module Kiosk
+    ''' <summary>
+    ''' The product name under which the program keeps its settings: My.Application's, which comes
+    ''' from the process's entry assembly.
+    ''' </summary>
+    Public ReadOnly AppName As String = New Microsoft.VisualBasic.ApplicationServices.AssemblyInfo(Reflection.Assembly.GetEntryAssembly).ProductName
+
     Public Function NewFolder() As IO.DirectoryInfo
         Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "kiosktest_" & Guid.NewGuid.ToString("N")))
     End Function
 
     Public Function Start(ByVal Database As IO.DirectoryInfo) As CyreRel.frmCyreRel
-        SaveSetting("CyreRel", "Properties", "DatabaseFolder", Database.FullName)
+        SaveSetting(AppName, "Properties", "DatabaseFolder", Database.FullName)
         Dim f As CyreRel.frmCyreRel = CType(MainFormOf(New CyreRel.My.MyApplication), CyreRel.frmCyreRel)
         f.Show()
         f.TimerStart.Enabled = False

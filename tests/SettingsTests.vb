@@ -28,13 +28,13 @@ Public Class SettingsTests
                              Assert.True(Props.Visible)
                              Props.chkBuzzer.Checked = False
                              Props.chkBuzzer.Checked = True
-                             Assert.Equal("True", GetSetting("CyreRel", "Properties", "UseBuzzer"))
+                             Assert.Equal("True", GetSetting(Kiosk.AppName, "Properties", "UseBuzzer"))
                              Props.btnBuzzerSettings.PerformClick()
                              Dim Buzzer As CyreRel.frmKeyHook = CType(FieldOf(f, "fKeyHook"), CyreRel.frmKeyHook)
                              Assert.True(Buzzer.Visible)
                              Buzzer.txtLParam_VkCode.Text = CInt(Keys.F9).ToString
                              Buzzer.btnSave.PerformClick()
-                             Assert.Equal("120", GetSetting("CyreRel", "KeyHook", "LParam_VkCode"))
+                             Assert.Equal("120", GetSetting(Kiosk.AppName, "KeyHook", "LParam_VkCode"))
 
                              PressKey(f, "F8")
                              Assert.False(f.chkTakeFoto.Checked)
@@ -87,9 +87,9 @@ Public Class SettingsTests
                              Assert.True(Pump(3000, Function() MonoProcesses("osk.exe").Count > 0))
                              Assert.True(Pump(1500, Function() Not f.TimerKeyboardMove.Enabled))
                              Assert.True(f.SplitContainerMainAndKeyBoard.Panel2.Height < Open)
-                             Assert.Equal("True", GetSetting("CyreRel", "Properties", "Keyboard"))
+                             Assert.Equal("True", GetSetting(Kiosk.AppName, "Properties", "Keyboard"))
                              Props.chkWindowsKeyboard.Checked = False
-                             Assert.Equal("False", GetSetting("CyreRel", "Properties", "Keyboard"))
+                             Assert.Equal("False", GetSetting(Kiosk.AppName, "Properties", "Keyboard"))
                          Finally
                              For Each Id As Integer In MonoProcesses("osk.exe")
                                  Process.GetProcessById(Id).Kill()
@@ -132,7 +132,7 @@ Public Class SettingsTests
                              Props.txtDatabaseFolder.Text = NewDb.FullName
                              AnswerDialogs("OK")
                              Props.btnSetDatabase.PerformClick()
-                             Assert.Equal(NewDb.FullName, GetSetting("CyreRel", "Properties", "DatabaseFolder"))
+                             Assert.Equal(NewDb.FullName, GetSetting(Kiosk.AppName, "Properties", "DatabaseFolder"))
                          Finally
                              Kiosk.Close(f)
                          End Try

@@ -4,16 +4,16 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/Tests.vbproj
 export MONO_IOMAP=all ALSA_CONFIG_PATH="/usr/share/alsa/alsa.conf:$PWD/stubs/asound-null.conf"
-mkdir -p tests/bin/Debug/net48/runner
 cd tests/bin/Debug/net48
-# The runner, with the program's own setting that keeps the process alive when Mono's OleDb
-# finalizers throw (see 001_CyreRel/src/App.config).
-cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/. runner/
-sed -i 's#<runtime>#<runtime><legacyUnhandledExceptionPolicy enabled="1" />#' runner/xunit.console.exe.config
-runner=runner/xunit.console.exe
+# The runner sits beside the programs, as the program's own exe does (AppPath, the update's file
+# list), with the program's setting that keeps the process alive when Mono's OleDb finalizers
+# throw (see 001_CyreRel/src/App.config).
+cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/. .
+sed -i 's#<runtime>#<runtime><legacyUnhandledExceptionPolicy enabled="1" />#' xunit.console.exe.config
+runner=xunit.console.exe
 # An X server of its own, on the first free display, up before the tests start.
 n=100; while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
 Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfb=$!
 trap 'kill $xvfb' EXIT
 for i in $(seq 100); do [ -e /tmp/.X11-unix/X$n ] && break; sleep 0.1; done
-DISPLAY=:$n mono --debug "$runner" Tests.dll -noshadow "$@"
+DISPLAY=:$n mono --debug "$runner" Tests.dll -noshadow -appdomains denied "$@"
