@@ -288,7 +288,7 @@ Public Module modFileSystem
         On Error Resume Next
         If Length = -1 Then Length = Len(NewData)
         If Length = -1 Then Length = Marshal.SizeOf(NewData)
-        If Length = -1 Then Length = Marshal.SizeOf(NewData(0)) * UBound(NewData)
+        If Length = -1 Then Length = Marshal.SizeOf(NewData(0)) * (UBound(NewData) + 1)
         If Length = -1 Then Length = UBound(NewData)
         If Length = -1 Then
             Dim Dt As System.IO.UnmanagedMemoryStream = CType(NewData, System.IO.UnmanagedMemoryStream)
