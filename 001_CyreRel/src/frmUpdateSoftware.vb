@@ -1054,5 +1054,7 @@ Public Class frmUpdateSoftware
         Me.TimerMakeVisibleAtStartUp.Enabled = False
         Me.ShowInTaskbar = True
         Me.Opacity = 1
+        ' Under Mono, ShowInTaskbar recreates the window and shows it even while the form is hidden.
+        If Not Me.Visible Then Me.Visible = True : Me.Visible = False
     End Sub
 End Class
