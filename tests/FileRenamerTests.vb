@@ -108,16 +108,10 @@ Public Class FileRenamerTests
         End Using
         Assert.Equal("new app", IO.File.ReadAllText(IO.Path.Combine(Root.FullName, "app.exe")))
         Assert.Equal("new lib", IO.File.ReadAllText(IO.Path.Combine(Root.FullName, "sub", "lib.dll")))
-        Dim Started As Boolean = False
-        For Each d As String In IO.Directory.GetDirectories("/proc")
-            Try
-                If IO.File.ReadAllText(IO.Path.Combine(d, "cmdline")).Contains("osk.exe") Then
-                    Started = True
-                    Process.GetProcessById(CInt(IO.Path.GetFileName(d))).Kill()
-                End If
-            Catch ex As Exception
-            End Try
+        Dim Started As List(Of Integer) = Kiosk.MonoProcesses("osk.exe")
+        For Each Id As Integer In Started
+            Process.GetProcessById(Id).Kill()
         Next
-        Assert.True(Started)
+        Assert.NotEmpty(Started)
     End Sub
 End Class

@@ -55,4 +55,18 @@ Public Module Kiosk
             End Using
         Next
     End Sub
+
+    ''' <summary>
+    ''' The ids of the processes whose command line names Program (Mono names them all mono-sgen).
+    ''' </summary>
+    Public Function MonoProcesses(ByVal Program As String) As List(Of Integer)
+        Dim Result As New List(Of Integer)
+        For Each d As String In IO.Directory.GetDirectories("/proc")
+            Try
+                If IO.File.ReadAllText(IO.Path.Combine(d, "cmdline")).Contains(Program) Then Result.Add(CInt(IO.Path.GetFileName(d)))
+            Catch ex As Exception
+            End Try
+        Next
+        Return Result
+    End Function
 End Module

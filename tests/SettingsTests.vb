@@ -59,20 +59,6 @@ Public Class SettingsTests
                          End Try
                      End Sub)
     End Sub
-    ''' <summary>
-    ''' The command lines of the processes that run Program under mono.
-    ''' </summary>
-    Private Shared Function MonoProcesses(ByVal Program As String) As List(Of Integer)
-        Dim Result As New List(Of Integer)
-        For Each d As String In IO.Directory.GetDirectories("/proc")
-            Try
-                If IO.File.ReadAllText(IO.Path.Combine(d, "cmdline")).Contains(Program) Then Result.Add(CInt(IO.Path.GetFileName(d)))
-            Catch ex As Exception
-            End Try
-        Next
-        Return Result
-    End Function
-
     <Fact>
     Public Sub WindowsKeyboardOptionStartsTheKeyboardStandInAndHidesTheTouchKeyboard()
         UiThread.Run(Sub()
@@ -84,14 +70,14 @@ Public Class SettingsTests
                              f.btnProperties.PerformClick()
                              Dim Props As CyreRel.frmProperties = CType(FieldOf(f, "fProperties"), CyreRel.frmProperties)
                              Props.chkWindowsKeyboard.Checked = True
-                             Assert.True(Pump(3000, Function() MonoProcesses("osk.exe").Count > 0))
+                             Assert.True(Pump(3000, Function() Kiosk.MonoProcesses("osk.exe").Count > 0))
                              Assert.True(Pump(1500, Function() Not f.TimerKeyboardMove.Enabled))
                              Assert.True(f.SplitContainerMainAndKeyBoard.Panel2.Height < Open)
                              Assert.Equal("True", GetSetting(Kiosk.AppName, "Properties", "Keyboard"))
                              Props.chkWindowsKeyboard.Checked = False
                              Assert.Equal("False", GetSetting(Kiosk.AppName, "Properties", "Keyboard"))
                          Finally
-                             For Each Id As Integer In MonoProcesses("osk.exe")
+                             For Each Id As Integer In Kiosk.MonoProcesses("osk.exe")
                                  Process.GetProcessById(Id).Kill()
                              Next
                              Kiosk.Close(f)

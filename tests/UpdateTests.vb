@@ -54,16 +54,6 @@ Public Class UpdateTests
         Pump(300)
     End Sub
 
-    Private Shared Function FileRenamerRuns() As Boolean
-        For Each d As String In IO.Directory.GetDirectories("/proc")
-            Try
-                If IO.File.ReadAllText(IO.Path.Combine(d, "cmdline")).Contains("FileRenamer.exe") Then Return True
-            Catch ex As Exception
-            End Try
-        Next
-        Return False
-    End Function
-
     <Fact>
     Public Sub CheckListsTheNewerFileDownloadWritesItAsNewAndRestartPutsItInPlace()
         Dim ServerFolder As IO.DirectoryInfo = Kiosk.NewFolder
@@ -94,10 +84,10 @@ Public Class UpdateTests
                              End Try
                          End Sub)
             Dim Until As DateTime = Now.AddSeconds(30)
-            Do While (FileRenamerRuns() Or IO.File.Exists(IO.Path.Combine(Bin, "UpdPlugin.dll.new"))) And Now < Until
+            Do While (Kiosk.MonoProcesses("FileRenamer.exe").Count > 0 Or IO.File.Exists(IO.Path.Combine(Bin, "UpdPlugin.dll.new"))) And Now < Until
                 Threading.Thread.Sleep(200)
             Loop
-            Assert.False(FileRenamerRuns())
+            Assert.False(Kiosk.MonoProcesses("FileRenamer.exe").Count > 0)
             Assert.Equal(Newer, IO.File.ReadAllBytes(IO.Path.Combine(Bin, "UpdPlugin.dll")))
             Assert.True(IO.File.Exists(IO.Path.Combine(Bin, "UpdPlugin.dll.bak")))
         Finally
