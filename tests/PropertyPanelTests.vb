@@ -46,7 +46,6 @@ Public Class PropertyPanelTests
                          Dim f As CyreRel.frmCyreRel = Kiosk.Start(Db)
                          Try
                              Dim p As CyreRel.ucFilePropertyEditor = f.UcFilePropertyEditor1
-                             Assert.Equal("ERROR DB not found", p.tpDatabase.Text)
                              p.TabControl1.SelectedTab = p.tpPreview
                              f.UcThumbnail1.RefreshCatNow()
                              f.UcThumbnail1.FindCat("Garten")
@@ -154,6 +153,96 @@ Public Class PropertyPanelTests
                              f.btnBonus.PerformClick()
                              Assert.Equal(Rating.Maximum, Rating.Value)
                              Assert.False(Message.Visible)
+                         Finally
+                             Kiosk.Close(f)
+                         End Try
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The row of a photo in the database file beside the program, Nothing while it has none.
+    ''' </summary>
+    Private Shared Function DatabaseRow(ByVal p As CyreRel.ucFilePropertyEditor, ByVal Table As String, ByVal Photo As String) As DataRow
+        Dim ds As New DataSet
+        ds.ReadXml(CType(FieldOf(p, "_fiDatabase"), IO.FileInfo).FullName, XmlReadMode.ReadSchema)
+        Return ds.Tables(Table).Select(Table.Substring(0, 1) & "filefullname='" & Photo.Replace("'", "''") & "'").FirstOrDefault
+    End Function
+
+    Private Shared Sub ClickPhoto(ByVal f As CyreRel.frmCyreRel, ByVal Name As String)
+        For Each i As ListViewItem In f.UcThumbnail1.lvImages.Items
+            i.Selected = (i.ToolTipText = Name)
+        Next
+        Pump(1500)
+    End Sub
+
+    Private Shared Function StartWithTwoPhotos(ByRef Photo As String) As CyreRel.frmCyreRel
+        Dim Db As IO.DirectoryInfo = Kiosk.NewFolder
+        Kiosk.AddPhotos(Db, "Garten", "it's", "b")
+        Photo = IO.Path.Combine(Db.FullName, "Garten", "it's.jpg")
+        Dim f As CyreRel.frmCyreRel = Kiosk.Start(Db)
+        f.UcThumbnail1.RefreshCatNow()
+        f.UcThumbnail1.FindCat("Garten")
+        Pump(3000, Function() f.UcThumbnail1.lvImages.Items.Count = 2)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub DatabaseTabKeepsEachPhotosValuesInTheDatabaseFile()
+        UiThread.Run(Sub()
+                         Dim A As String = Nothing
+                         Dim f As CyreRel.frmCyreRel = StartWithTwoPhotos(A)
+                         Try
+                             Dim p As CyreRel.ucFilePropertyEditor = f.UcFilePropertyEditor1
+                             Assert.True(p.tpDatabase.Enabled)
+                             ClickPhoto(f, "it's.jpg")
+                             p.rtbDescription.Text = "Am Teich"
+                             p.txtAutor.Text = "Anna"
+                             p.chkMarked.Checked = True
+                             f.btnBonus.PerformClick()
+                             Pump(1000)
+                             Dim Row As DataRow = DatabaseRow(p, "fileproperties", A)
+                             Assert.Equal({"Am Teich", "Anna", "1", "2"}, {Row("fdescription"), Row("fautor"), Row("fmarked").ToString, Row("fpoints").ToString})
+
+                             ' Another photo shows the default row's values, and reading them writes nothing.
+                             ClickPhoto(f, "b.jpg")
+                             Pump(1000)
+                             Assert.Equal({"", "", "False", "1"}, {p.rtbDescription.Text, p.txtAutor.Text, p.chkMarked.Checked.ToString, p.trckRating.Value.ToString})
+                             Assert.Null(DatabaseRow(p, "fileproperties", IO.Path.Combine(IO.Path.GetDirectoryName(A), "b.jpg")))
+                             p.rtbDescription.Text = "Beet"
+                             Pump(1000)
+
+                             ClickPhoto(f, "it's.jpg")
+                             Assert.Equal({"Am Teich", "Anna", "True", "2"}, {p.rtbDescription.Text, p.txtAutor.Text, p.chkMarked.Checked.ToString, p.trckRating.Value.ToString})
+                             ClickPhoto(f, "b.jpg")
+                             Assert.Equal("Beet", p.rtbDescription.Text)
+                         Finally
+                             Kiosk.Close(f)
+                         End Try
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PersonTabKeepsTheNameEnteredForEachPhoto()
+        UiThread.Run(Sub()
+                         Dim A As String = Nothing
+                         Dim f As CyreRel.frmCyreRel = StartWithTwoPhotos(A)
+                         Try
+                             Dim p As CyreRel.ucFilePropertyEditor = f.UcFilePropertyEditor1
+                             p.TabControl1.SelectedTab = p.tpPerson
+                             ClickPhoto(f, "it's.jpg")
+                             Assert.Equal("", Rows(p.dgvPerson)("pname"))
+                             p.dgvPerson.CurrentCell = p.dgvPerson.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "pname").Cells(1)
+                             p.dgvPerson.BeginEdit(True)
+                             p.dgvPerson.EditingControl.Text = "Anna"
+                             p.dgvPerson.EndEdit()
+                             Pump(1000)
+                             Assert.Equal("Anna", DatabaseRow(p, "personinfo", A)("pname"))
+
+                             ClickPhoto(f, "b.jpg")
+                             Assert.Equal("", Rows(p.dgvPerson)("pname"))
+                             ClickPhoto(f, "it's.jpg")
+                             Assert.Equal("Anna", Rows(p.dgvPerson)("pname"))
+                             Assert.Equal(A, Rows(p.dgvPerson)("pfilefullname"))
                          Finally
                              Kiosk.Close(f)
                          End Try

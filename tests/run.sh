@@ -6,10 +6,8 @@ dotnet build tests/Tests.vbproj
 export MONO_IOMAP=all ALSA_CONFIG_PATH="/usr/share/alsa/alsa.conf:$PWD/stubs/asound-null.conf"
 cd tests/bin/Debug/net48
 # The runner sits beside the programs, as the program's own exe does (AppPath, the update's file
-# list), with the program's setting that keeps the process alive when Mono's OleDb finalizers
-# throw (see 001_CyreRel/src/App.config).
+# list).
 cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/. .
-sed -i 's#<runtime>#<runtime><legacyUnhandledExceptionPolicy enabled="1" />#' xunit.console.exe.config
 runner=xunit.console.exe
 # An X server of its own, on the first free display, up before the tests start.
 n=100; while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done

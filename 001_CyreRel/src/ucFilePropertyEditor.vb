@@ -85,8 +85,8 @@ Public Class ucFilePropertyEditor
             ' is missing.
             Return -99999
         End If
-        ' The write methods skip their work while this flag is set, so values loaded into the
-        ' controls here are not written straight back.
+        ' The change handler and the write methods skip their work while this flag is set, so
+        ' values loaded into the controls here are not written straight back.
         _DBLock = True
         If IsNothing(Lfi) OrElse Lfi.Count = 0 Then
             ' Only zero versus nonzero is tested by the caller, so combining the codes with Or
@@ -184,22 +184,19 @@ Public Class ucFilePropertyEditor
         End If
 
         Dim LErrorNumber As Integer
-        If db.StartRead(SQL) Then
-            If db.MoveNext Then
-                ' If the query runs but finds no row, the grid stays empty. Empty rows for every
-                ' column are added only when StartRead fails.
-                dgvPerson.Rows.Clear()
-                For Each s As String In Header
-                    Dim LValue As Object
-                    Try
-                        LValue = db.Read(s)
-                        s = cLanguage.GetWord(s, s)
-                        dgvPerson.Rows.Add(s, LValue)
-                    Catch ex As Exception
-                        LErrorNumber = 1000
-                    End Try
-                Next
-            End If
+        ' A file without a row, or a failed read, gets empty rows for every column to fill in.
+        If db.StartRead(SQL) AndAlso db.MoveNext Then
+            dgvPerson.Rows.Clear()
+            For Each s As String In Header
+                Dim LValue As Object
+                Try
+                    LValue = db.Read(s)
+                    s = cLanguage.GetWord(s, s)
+                    dgvPerson.Rows.Add(s, LValue)
+                Catch ex As Exception
+                    LErrorNumber = 1000
+                End Try
+            Next
         Else
             '### Datensatz läd nicht also anlegen
             For Each s As String In Header
@@ -324,7 +321,7 @@ Public Class ucFilePropertyEditor
     End Sub
 
     Private Sub DatabaseControl_TextChanged(sender As Object, e As System.EventArgs) Handles txtAutor.TextChanged, txtCategories.TextChanged, chkMarked.CheckedChanged, DateTimePicker1.ValueChanged, trckRating.ValueChanged, rtbDescription.TextChanged
-        If _Init <> TB.Enumerations.InitializeEnum.Initialized Then
+        If _Init <> TB.Enumerations.InitializeEnum.Initialized OrElse _DBLock Then
             Exit Sub
         End If
         RefreshWorkingState(WorkingStateEnum.Running)
