@@ -75,19 +75,23 @@ Public Class KioskTests
     Public Sub CategoriesFollowTheSearchAndLoadTheirPhotosNewestFirst()
         UiThread.Run(Sub()
                          Dim Db As IO.DirectoryInfo = Kiosk.NewFolder
-                         Kiosk.AddPhotos(Db, "Garten", "2020-01-01_01-00-00", "2020-01-02_01-00-00")
+                         ' Photos and folders written out of name order, which the file system keeps.
                          Kiosk.AddPhotos(Db, "Hunde", "2021-01-01_01-00-00")
+                         Kiosk.AddPhotos(Db, "Garten", "2021-05-01_10-00-00", "2021-05-03_12-00-00", "2021-05-02_11-00-00")
+                         For Each n As String In {"Urlaub", "GEB", "UNBENANNT", "Geburtstag", "NEU"}
+                             Db.CreateSubdirectory(n)
+                         Next
                          Dim f As CyreRel.frmCyreRel = Kiosk.Start(Db)
                          Try
                              Dim t As CyreRel.ucThumbnail = f.UcThumbnail1
                              t.RefreshCatNow()
-                             Assert.Equal(2, t.dgvCategories.Rows.Count)
+                             Assert.Equal({"Garten", "GEB", "Geburtstag", "Hunde", "NEU", "UNBENANNT", "Urlaub"}, t.dgvCategories.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("dgvCategorie").Value)))
                              For Each k As String In {"CLR", "G", "A", "R"}
                                  Kiosk.KeyboardKey(f, k).PerformClick()
                              Next
                              Assert.Equal("Garten", t.Categorie)
-                             Assert.True(Pump(3000, Function() t.lvImages.Items.Count = 2))
-                             Assert.Equal("2020-01-02_01-00-00.jpg", t.lvImages.Items(0).ToolTipText)
+                             Assert.True(Pump(3000, Function() t.lvImages.Items.Count = 3))
+                             Assert.Equal({"2021-05-03_12-00-00.jpg", "2021-05-02_11-00-00.jpg", "2021-05-01_10-00-00.jpg"}, t.lvImages.Items.Cast(Of ListViewItem).Select(Function(i) i.ToolTipText))
 
                              t.txtInput.Text = "zzz"
                              Assert.Null(t.Categorie)
@@ -96,7 +100,7 @@ Public Class KioskTests
 
                              Dim Input As CyreRel.frmInput = CType(FieldOf(f, "fInput"), CyreRel.frmInput)
                              Input.Show()
-                             t.dgvCategories.Rows(1).Selected = True
+                             t.dgvCategories.Rows(3).Selected = True
                              CallPrivate(t, "dgvCategories_Click", t.dgvCategories, EventArgs.Empty)
                              Assert.Equal("Hunde", Input.txtInput.Text)
                              Input.Hide()

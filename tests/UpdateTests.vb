@@ -131,6 +131,36 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
+    Public Sub BetaCheckAsksForTheProgramsExeUnderItsBetaName()
+        Dim ServerFolder As IO.DirectoryInfo = Kiosk.NewFolder
+        Dim Beta As String = IO.Path.Combine(ServerFolder.FullName, "xunit.console_BETA.exe")
+        OfferNewerPlugin(ServerFolder)
+        RemovePlugin()
+        IO.File.Move(IO.Path.Combine(ServerFolder.FullName, "UpdPlugin.dll"), Beta)
+        Dim Domain As String = Nothing
+        Dim Server As Process = StartServer(ServerFolder, Domain)
+        Try
+            UiThread.Run(Sub()
+                             Dim f As CyreRel.frmCyreRel = Kiosk.Start(Kiosk.NewFolder)
+                             Try
+                                 Dim u As CyreRel.frmUpdateSoftware = OpenUpdateDialog(f, Domain)
+                                 AnswerDialogs("Yes")
+                                 u.chkBeta.Checked = True
+                                 IO.File.Delete(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory), "xunit.console_BETA.lnk"))
+                                 Check(u)
+                                 Assert.Equal(1, u.dgv.Rows.Count)
+                                 Assert.Equal(IO.Path.Combine(Bin, "xunit.console_BETA.exe"), CType(u.dgv.Rows(0).Cells("dgv_object").Value, CyreRel.clsUpdateInfo).ModuleInfo.FileName)
+                                 Assert.Equal("9.0.0", u.dgv.Rows(0).Cells("dgv_onlineversion").Value.ToString)
+                             Finally
+                                 Kiosk.Close(f)
+                             End Try
+                         End Sub)
+        Finally
+            Server.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LogSelectionBetaShortcutAndTheDailyCheckAtStart()
         Dim ServerFolder As IO.DirectoryInfo = Kiosk.NewFolder
         Dim Domain As String = Nothing

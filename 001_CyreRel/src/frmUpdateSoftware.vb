@@ -716,7 +716,7 @@ Public Class frmUpdateSoftware
             Log("Creating Beta file list")
             lSoftwareInfoList = New List(Of clsUpdateInfo.SoftwareInfoClass)
             Dim lBetaFiles As New List(Of String)
-            lBetaFiles.AddRange(lstPath.ToArray)
+            lBetaFiles.AddRange(fiApp.Directory.GetFiles("*", System.IO.SearchOption.AllDirectories).Select(Function(f) f.FullName).Where(Function(n) lstPath.Contains(n.ToLower)))
 
             For Each item As String In lBetaFiles
                 If item.ToLower.EndsWith(".exe") Then

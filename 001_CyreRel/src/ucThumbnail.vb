@@ -276,7 +276,7 @@ Public Class ucThumbnail
         If _AbortThImg Then Exit Sub
         Dim DirInfo As DirectoryInfo = _BaseDirectory.CreateSubdirectory(Me.Categorie)
         Dim fi As FileInfo
-        For Each fi In DirInfo.GetFiles("*.jpg")
+        For Each fi In DirInfo.GetFiles("*.jpg").OrderBy(Function(f) f.Name, StringComparer.OrdinalIgnoreCase)
             If _AbortThImg Then Exit Sub
             AddImageInListView(fi)
             System.Threading.Thread.Sleep(15)
@@ -360,7 +360,7 @@ Public Class ucThumbnail
         Try
             Me.dgvCategories.Rows.Clear()
             If Not _BaseDirectory.Exists Then _BaseDirectory.Create()
-            For Each DirInfo As DirectoryInfo In _BaseDirectory.GetDirectories()
+            For Each DirInfo As DirectoryInfo In _BaseDirectory.GetDirectories().OrderBy(Function(d) d.Name, StringComparer.OrdinalIgnoreCase)
                 ' Any file counts, not only JPEGs.
                 If DirInfo.GetFiles().Length > 0 Then
                     Try
