@@ -92,7 +92,7 @@ Namespace Global.System.Data.OleDb
 
     Public Class OleDbCommand
         Public Property CommandText As String
-        Public Property Connection As OleDbConnection
+        Private ReadOnly Connection As OleDbConnection
         Public ReadOnly Property Parameters As New OleDbParameterCollection
 
         Private Const Filter As String = "(?<filter>\w+='(?:[^']|'')*')"
