@@ -4,13 +4,15 @@
 ' file that the connection string's "data source=" names, as a DataSet's XML with its schema. Each
 ' statement reads that file and each change writes it back. Only the statements that the program
 ' sends are carried out: SELECT * FROM t [WHERE col='value'], DELETE * FROM t WHERE col='value'
-' and INSERT INTO t (cols) VALUES(?,...) with the parameters in their order.
+' and INSERT INTO t (cols) VALUES(?,...) with the parameters in their order. As with Jet, a
+' connection takes one open reader at a time, and closing the connection closes it.
 Imports System.Text.RegularExpressions
 
 Namespace Global.System.Data.OleDb
     Public Class OleDbConnection
         Private _State As ConnectionState = ConnectionState.Closed
         Friend ReadOnly DataSource As String
+        Friend Reader As OleDbDataReader
 
         Public Sub New(ByVal ConnectionString As String)
             DataSource = Regex.Match(ConnectionString, "data source=([^;]*)", RegexOptions.IgnoreCase).Groups(1).Value.Trim
@@ -28,6 +30,11 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Close()
             _State = ConnectionState.Closed
+            If Reader IsNot Nothing Then Reader.Close()
+        End Sub
+
+        Friend Sub CheckNoOpenReader()
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Throw New InvalidOperationException("There is already an open DataReader associated with this Connection which must be closed first.")
         End Sub
 
         Friend Function Load() As DataSet
@@ -88,6 +95,12 @@ Namespace Global.System.Data.OleDb
         Public Sub Close()
             Reader.Close()
         End Sub
+
+        Public ReadOnly Property IsClosed As Boolean
+            Get
+                Return Reader.IsClosed
+            End Get
+        End Property
     End Class
 
     Public Class OleDbCommand
@@ -119,15 +132,18 @@ Namespace Global.System.Data.OleDb
         Public Function ExecuteReader() As OleDbDataReader
             Dim m As Match = SelectSql.Match(CommandText)
             If Not m.Success Then Throw New NotSupportedException("Not supported: " & CommandText)
+            Connection.CheckNoOpenReader()
             Dim Table As DataTable = Connection.Load.Tables(m.Groups("table").Value)
             Dim Result As DataTable = Table.Clone
             For Each r As DataRow In Rows(Table, m)
                 Result.ImportRow(r)
             Next
-            Return New OleDbDataReader(Result)
+            Connection.Reader = New OleDbDataReader(Result)
+            Return Connection.Reader
         End Function
 
         Public Function ExecuteNonQuery() As Integer
+            Connection.CheckNoOpenReader()
             Dim ds As DataSet = Connection.Load
             Dim Count As Integer
             Dim m As Match = DeleteSql.Match(CommandText)
@@ -145,9 +161,9 @@ Namespace Global.System.Data.OleDb
                 Dim Row As DataRow = Table.NewRow
                 For i As Integer = 0 To Columns.Length - 1
                     Dim v As Object = Parameters(i).Value
-                    ' Dates arrive as text, day first, as the program hands them to Jet.
+                    ' Dates arrive as text, year first, as the program hands them to Jet.
                     If Table.Columns(Columns(i)).DataType Is GetType(Date) AndAlso TypeOf v Is String Then
-                        v = Date.ParseExact(CStr(v), "dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.CurrentCulture)
+                        v = Date.ParseExact(CStr(v), "yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
                     End If
                     Row(Columns(i)) = v
                 Next

@@ -43,7 +43,7 @@ Public Class FileRenamerTests
                              IO.File.Delete(IO.Path.Combine(Root.FullName, "sub", "lib.dll.NEW"))
                              f.btnExecute.PerformClick()
                              Assert.Equal("DONE", RowOf(f, "app.exe.new").Cells("dgv_state").Value)
-                             Assert.Equal("CHANGED", RowOf(f, "lib.dll.NEW").Cells("dgv_state").Value)
+                             Assert.StartsWith("ERROR: ", CStr(RowOf(f, "lib.dll.NEW").Cells("dgv_state").Value))
                              Assert.Equal("new app", IO.File.ReadAllText(IO.Path.Combine(Root.FullName, "app.exe")))
                              Assert.Equal("old app", IO.File.ReadAllText(IO.Path.Combine(Root.FullName, "app.exe.bak")))
                              Assert.False(IO.File.Exists(IO.Path.Combine(Root.FullName, "app.exe.new")))
@@ -67,6 +67,8 @@ Public Class FileRenamerTests
                              f.txtMask1.Text = "a"
                              f.txtMask2.Text = "o"
                              Assert.Equal("bonAno", CallPrivate(f, "Renamer", "banAna"))
+                             f.txtMask1.Text = ""
+                             Assert.Equal("banAna", CallPrivate(f, "Renamer", "banAna"))
                          Finally
                              f.Dispose()
                          End Try

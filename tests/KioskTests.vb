@@ -92,6 +92,12 @@ Public Class KioskTests
                              Assert.Equal("Garten", t.Categorie)
                              Assert.True(Pump(3000, Function() t.lvImages.Items.Count = 3))
                              Assert.Equal({"2021-05-03_12-00-00.jpg", "2021-05-02_11-00-00.jpg", "2021-05-01_10-00-00.jpg"}, t.lvImages.Items.Cast(Of ListViewItem).Select(Function(i) i.ToolTipText))
+                             ' Another category chosen while the pictures loaded for the last one still wait for the UI thread.
+                             t.FindCat("Garten")
+                             Threading.Thread.Sleep(300)
+                             t.FindCat("Hunde")
+                             Pump(1000)
+                             Assert.Equal({"2021-01-01_01-00-00.jpg"}, t.lvImages.Items.Cast(Of ListViewItem).Select(Function(i) i.ToolTipText))
 
                              t.txtInput.Text = "zzz"
                              Assert.Null(t.Categorie)

@@ -75,6 +75,12 @@ Public Class PropertyPanelTests
                              p.ContextMenuStripLanguage.Items(Languages.IndexOf("English.lan")).PerformClick()
                              Assert.Equal("Properties", p.tsTitle.Text)
                              Assert.Equal("Author", p.lblAutor.Text)
+
+                             ' A maker written over two lines.
+                             SaveJpegWithMaker(IO.Path.Combine(Cat.FullName, "c.jpg"), "Test" & vbCrLf & "Cam")
+                             p.Lfi = New List(Of IO.FileInfo) From {New IO.FileInfo(IO.Path.Combine(Cat.FullName, "c.jpg"))}
+                             Assert.True(Pump(2000, Function() Rows(p.dgvExif).ContainsKey("Camera maker")))
+                             Assert.Equal("Test", Rows(p.dgvExif)("Camera maker"))
                          Finally
                              Kiosk.Close(f)
                          End Try
@@ -97,6 +103,12 @@ Public Class PropertyPanelTests
                              Assert.Equal("hello", p.rtbPreview.Text)
                              Assert.False(p.picPreview.Visible)
                              Assert.Equal({"File"}, Rows(p.dgvExif).Keys.ToArray)
+
+                             ' A file deleted before the delayed read.
+                             p.Lfi = New List(Of IO.FileInfo) From {New IO.FileInfo(fi.FullName)}
+                             IO.File.Delete(fi.FullName)
+                             Pump(1000)
+                             Assert.Equal("note.txt", Rows(p.dgvFile)("Name"))
                          Finally
                              Host.Dispose()
                          End Try
@@ -153,6 +165,13 @@ Public Class PropertyPanelTests
                              f.btnBonus.PerformClick()
                              Assert.Equal(Rating.Maximum, Rating.Value)
                              Assert.False(Message.Visible)
+
+                             ' OK before the countdown ends leaves the box for the next message.
+                             Message.ShowMessage("eins", 1)
+                             Message.btnOK.PerformClick()
+                             Pump(2500)
+                             Message.ShowMessage("zwei", 5)
+                             Assert.True(Message.Visible)
                          Finally
                              Kiosk.Close(f)
                          End Try
@@ -215,6 +234,15 @@ Public Class PropertyPanelTests
                              Assert.Equal({"Am Teich", "Anna", "True", "2"}, {p.rtbDescription.Text, p.txtAutor.Text, p.chkMarked.Checked.ToString, p.trckRating.Value.ToString})
                              ClickPhoto(f, "b.jpg")
                              Assert.Equal("Beet", p.rtbDescription.Text)
+                             p.DateTimePicker1.Value = New Date(2026, 5, 4, 15, 30, 0)
+                             Assert.Contains("15:30", p.DateTimePicker1.Text)
+
+                             ' The database class reads again with the same statement, and takes no insert without a table.
+                             Dim Db As Object = Activator.CreateInstance(GetType(CyreRel.ucFilePropertyEditor).Assembly.GetType("CyreRel.TB.DataBase.modDataBase+clsDatabase"), CType(FieldOf(p, "_fiDatabase"), IO.FileInfo).FullName)
+                             Assert.True(CBool(CallPrivate(Db, "StartRead", "SELECT * FROM fileproperties")))
+                             Assert.True(CBool(CallPrivate(Db, "StartRead", "SELECT * FROM fileproperties")))
+                             Assert.True(CBool(CallPrivate(Db, "MoveNext")))
+                             Assert.False(CBool(CallPrivate(Db, "ExecuteAdd", "INSERT INTO fileproperties")))
                          Finally
                              Kiosk.Close(f)
                          End Try
@@ -229,9 +257,12 @@ Public Class PropertyPanelTests
                          Try
                              Dim p As CyreRel.ucFilePropertyEditor = f.UcFilePropertyEditor1
                              p.TabControl1.SelectedTab = p.tpPerson
+                             ' The name is entered under one language's caption after a change to another.
+                             CType(FieldOf(p, "cLanguage"), CyreRel.clsLanguage).SetWord("pname", "Vorname")
                              ClickPhoto(f, "it's.jpg")
-                             Assert.Equal("", Rows(p.dgvPerson)("pname"))
-                             p.dgvPerson.CurrentCell = p.dgvPerson.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "pname").Cells(1)
+                             Assert.Equal("", Rows(p.dgvPerson)("Vorname"))
+                             p.ContextMenuStripLanguage.Items.Cast(Of ToolStripItem).First(Function(i) i.Text = "English.lan").PerformClick()
+                             p.dgvPerson.CurrentCell = p.dgvPerson.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "Vorname").Cells(1)
                              p.dgvPerson.BeginEdit(True)
                              p.dgvPerson.EditingControl.Text = "Anna"
                              p.dgvPerson.EndEdit()

@@ -55,7 +55,10 @@ Public Class ToolboxTests
         Assert.Equal(16, GetMD5Hash(Photo).Length)
         Assert.Equal(GetMD5Hash("kiosk"), GetMD5Hash("kiosk", System.Text.Encoding.GetEncoding("iso-8859-1")))
         Assert.NotEqual(GetMD5Hash("kiosk"), GetMD5Hash("Kiosk"))
-        Assert.Equal(New Byte() {1, 2, 250}, LoadFileAsByteArray(Photo.FullName))
+        ' Another reader of the file lets it be read, though not written.
+        Using Reader As New IO.FileStream(Photo.FullName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            Assert.Equal(New Byte() {1, 2, 250}, LoadFileAsByteArray(Photo.FullName))
+        End Using
 
         Dim Text As String = IO.Path.Combine(Dir.FullName, "note.txt")
         Assert.Equal("", LoadStringFromFile(Text))
@@ -63,12 +66,15 @@ Public Class ToolboxTests
         Assert.Equal("Grüße", LoadStringFromFile(Text))
         Assert.False(SaveFile("", "lost"))
         Dim Data As Object = New Byte() {7, 8, 9}
-        SaveFile(IO.Path.Combine(Dir.FullName, "data.bin"), Data)
+        Assert.True(SaveFile(IO.Path.Combine(Dir.FullName, "data.bin"), Data))
         Assert.Equal(New Byte() {7, 8, 9}, IO.File.ReadAllBytes(IO.Path.Combine(Dir.FullName, "data.bin")))
+        Dim Longer As Object = New List(Of String) From {"a", "b", "an entry longer than the next save"}
+        Assert.True(SaveFile2(IO.Path.Combine(Dir.FullName, "list.bin"), Longer))
         Dim Serialized As Object = New List(Of String) From {"a", "b"}
         Assert.True(SaveFile2(IO.Path.Combine(Dir.FullName, "list.bin"), Serialized))
         Using fs As New IO.FileStream(IO.Path.Combine(Dir.FullName, "list.bin"), IO.FileMode.Open)
             Assert.Equal({"a", "b"}, CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs), List(Of String)))
+            Assert.Equal(fs.Length, fs.Position)
         End Using
         Assert.True(SaveFile2(IO.Path.Combine(Dir.FullName, "list.bin"), Nothing))
         Assert.False(IO.File.Exists(IO.Path.Combine(Dir.FullName, "list.bin")))
@@ -115,6 +121,8 @@ Public Class ToolboxTests
         Start = 0
         Assert.Equal("", ExtractStringFromString("abc", Start, "[", "]"))
         Assert.Equal(-1, Start)
+        Start = 0
+        Assert.Equal("", ExtractStringFromString("a[]b]", Start, "[", "]"))
         Assert.Equal(1, IndexOf("aaa", "aa", 1))
         Assert.Equal(-1, IndexOf("aaa", "aa", 2))
         Assert.Equal("c", SplitString(",;", "a,b;c", 2))
@@ -127,6 +135,7 @@ Public Class ToolboxTests
         Assert.Equal("ababab", StringDub(3, "ab"))
         Assert.Equal("", StringDub(0, "ab"))
         Assert.Equal("Hund ", FirstLetterUpperCase("hund"))
+        Assert.Equal("", FirstLetterUpperCase(""))
         Assert.Equal(42, ConvertFromString(GetType(Integer), "42"))
     End Sub
 
@@ -142,14 +151,18 @@ Public Class ToolboxTests
         Assert.Equal("???", Lang.GetWord("Save"))
         Lang.SetWord("Save", "Speichern")
         Lang.SetWord("Two", "eins" & vbCrLf & "zwei")
+        Lang.SetWord("Semi", "a;b")
         Lang.SaveLanguage()
         Assert.Equal({"Test.lan"}, Lang.GetLanguages.ToArray)
         Assert.Equal(IO.Path.Combine(Dir.FullName, "Test.lan"), Lang.GetLanguages(True)(0))
 
         Dim Again As New CyreRel.clsLanguage With {.LanguageDirectory = Dir.FullName}
-        Again.SelectedLanguage = "test"
+        Using Reader As New IO.FileStream(Lang.GetLanguages(True)(0), IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+            Again.SelectedLanguage = "test"
+        End Using
         Assert.Equal("Speichern", Again.GetWord("Save"))
         Assert.Equal("eins" & vbCrLf & "zwei", Again.GetWord("Two"))
+        Assert.Equal("a;b", Again.GetWord("Semi"))
         Assert.Equal("Fallback", Again.GetWord("Missing", "Fallback"))
         Lang.SelectedLanguage = "Test"
         Assert.Equal({True, False}, Changes.ToArray)
@@ -176,6 +189,13 @@ Public Class ToolboxTests
         Control.CreateFormElements(True, 0, Info, Panel)
         Assert.Equal("Camera", Info.DeviceInfo.Name)
         Assert.Equal(New Version(2, 5, 1), Info.DeviceInfo.Version)
+        ' A fresh record's Version field that is still Nothing takes its text as a Version too.
+        Dim Fresh As New CyreRel.clsUpdateInfo
+        Dim FreshPanel As Control = New Panel
+        Control.CreateFormElements(False, 0, Fresh, FreshPanel)
+        FreshPanel.Controls("txt_ModuleInfo_AssemblyVersion").Text = "3.1"
+        Control.CreateFormElements(True, 0, Fresh, FreshPanel)
+        Assert.Equal(New Version(3, 1), Fresh.ModuleInfo.AssemblyVersion)
 
         Dim Values As Dictionary(Of String, Object) = Control.CreateDictionaryOfClass(Info)
         Assert.Equal("Camera", Values("DeviceInfo_Name"))

@@ -32,8 +32,14 @@ Public Class UpdateTests
         l.Start()
         Dim Port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
         l.Stop()
-        Domain = "127.0.0.1:" & Port & "/update"
-        Dim p As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(Bin, "UpdateServer.exe") & """ """ & Folder.FullName & """ http://" & Domain & "/") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Domain = "localhost:" & Port & "/update"
+        ' The server answers over https with the localhost certificate that tests/run.sh makes and
+        ' trusts; Mono's HttpListener takes a port's certificate from these files.
+        Dim Certs As IO.DirectoryInfo = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), ".mono", "httplistener"))
+        For Each Ext As String In {".cer", ".pvk"}
+            IO.File.Copy(IO.Path.Combine(Bin, "localhost" & Ext), IO.Path.Combine(Certs.FullName, Port & Ext), True)
+        Next
+        Dim p As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(Bin, "UpdateServer.exe") & """ """ & Folder.FullName & """ https://" & Domain & "/") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         p.StandardOutput.ReadLine()
         Return p
     End Function

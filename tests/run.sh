@@ -9,6 +9,13 @@ cd tests/bin/Debug/net48
 # list).
 cp -r "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/. .
 runner=xunit.console.exe
+# The update server stand-in answers over https: a certificate for localhost, trusted by this
+# user's Mono, which the update tests hand to the server's port. It is made anew for each run
+# (cert-sync leaves this user's store holding just it), its subject new too, so that it takes no
+# older certificate's place in the store.
+makecert -r -eku 1.3.6.1.5.5.7.3.1 -n "CN=localhost, O=Kiosk tests $(date +%s)" -sv localhost.pvk localhost.cer >/dev/null
+openssl x509 -inform der -in localhost.cer -out localhost.pem
+cert-sync --user localhost.pem >/dev/null
 # An X server of its own, on the first free display, up before the tests start.
 n=100; while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
 Xvfb :$n -screen 0 1280x1024x24 -nolisten tcp >/dev/null 2>&1 & xvfb=$!

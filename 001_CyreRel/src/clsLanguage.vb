@@ -100,6 +100,7 @@ Public Class clsLanguage
         Dim ret As New List(Of String)
         Dim di As New DirectoryInfo(_LanguageDirectory)
 
+        If Not di.Exists Then Return ""
         For Each fi As FileInfo In di.GetFiles("*.png")
             ' The first ".png" whose name starts with the given prefix is returned; "" if none
             ' matches.
@@ -139,7 +140,7 @@ Public Class clsLanguage
 
             If fiLanguage.Exists = False Then Exit Sub
 
-            Dim fStream As New FileStream(fiLanguage.FullName, FileMode.Open)
+            Dim fStream As New FileStream(fiLanguage.FullName, FileMode.Open, FileAccess.Read)
             ' Read as UTF-16 to match what SaveLanguage writes.
             Dim sReader As New StreamReader(fStream, Encoding.Unicode)
             Dim LineIn As String = ""
@@ -199,8 +200,10 @@ Public Class clsLanguage
         Dim Txt As String
         For Each row As KeyValuePair(Of String, String) In diWords
             Txt = row.Value
-            ' Each entry must stay on one line, and SetWord turns "<newline>" back into CRLF.
+            ' Each entry must stay on one line in its own field, and SetWord turns "<newline>" back
+            ' into CRLF and "<semicolon>" back into ";".
             Txt = Replace(Txt, vbCrLf, "<newline>")
+            Txt = Replace(Txt, ";", "<semicolon>")
 
             sr.WriteLine(";" & row.Key & ";" & Txt & ";")
         Next
@@ -225,6 +228,7 @@ Public Class clsLanguage
             End If
 
             Wort = Replace(Wort, "<newline>", vbCrLf)
+            Wort = Replace(Wort, "<semicolon>", ";")
 
             diWords.Add(Key, Wort)
         End If

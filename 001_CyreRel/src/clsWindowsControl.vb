@@ -105,12 +105,12 @@ Public Class clsWindowsControl
          ' The new text box only supplied the name. The control already on the form is the one
          ' read or written.
          tbData = DirectCast(BaseControl.Controls.Find(tbData.Name, False)(0), TextBox)
-         ' The branch chooses by the field's current value, so a Version field holding Nothing is
-         ' written back as a String.
+         ' The branch chooses by the field's type, so a Version field holding Nothing is written
+         ' back as a Version too.
          If WriteDataFromTextBoxToClass = False Then
             'read daten
             tbData.Text = cFunctions.PP(ObjectValue)
-         ElseIf TypeOf ObjectValue Is System.Version Then
+         ElseIf fiChild.FieldType Is GetType(System.Version) Then
             'write daten
             fiChild.SetValue(fiMain.GetValue(myUpdateInfo), cFunctions.VersionParser(tbData.Text))
          Else

@@ -38,14 +38,14 @@ Public Class frmCyreRel
   Private fMessageBox As New frmMessageBox
 
   ''' <summary>
-  ''' Loads In_DirectShow.dll relative to the current directory and creates every public type with
+  ''' Loads In_DirectShow.dll from the program's folder and creates every public type with
   ''' an interface named like VideoInputInterface. Only the name is compared. If several types
   ''' match, the last one wins. If none match, cDx stays Nothing. A missing file throws out of
   ''' Initialize.
   ''' </summary>
   Private Sub CreatecDxFromFile()
 
-    Dim fi As New FileInfo("In_DirectShow.dll")
+    Dim fi As New FileInfo(IO.Path.Combine(Application.StartupPath, "In_DirectShow.dll"))
     Dim Assy As [Assembly]
     Dim myType As Type
     Dim myInterface As Type
@@ -358,7 +358,10 @@ Public Class frmCyreRel
     lblConnectingToCameraInfo.Visible = False
 
     SplitContainerLeftRight.SplitterDistance = 250
-    cDx.FrameRateTime = 56                      'Zügigen Stream
+    Try
+      cDx.FrameRateTime = 56                      'Zügigen Stream
+    Catch Exp2 As Exception
+    End Try
     ' Runs after the 56 ms rate is set, so 56 is saved and restored. The stream runs at 500 ms for
     ' the first 10 seconds and at 56 ms after that.
     CpuRequest(10)
@@ -368,6 +371,7 @@ Public Class frmCyreRel
 
   Private Sub cDx_ImageArrayIsReady(ByVal imageIdentifier As Integer, ByVal imageSize As System.Drawing.Size, ByVal BitsPerPixel As Integer, ByVal Stride As Integer) Handles cDx.ImageArrayIsReady
     Dim bmp As System.Drawing.Bitmap = ArrayToBitmapData(cDx.ImageByteArray, imageSize, PixelFormatInBytes(CInt(BitsPerPixel / 8)), Stride, False)
+    Dim OldImage As Image = pic.Image
     ' Scales pic to cover PanelPic, not to fit inside it. Example: a 640x480 frame (1.33) in an
     ' 800x400 panel (2.0) gives pic 800x600, so the height spills past the panel.
     Dim arMax As Single = CSng(PanelPic.Width / PanelPic.Height)
@@ -381,6 +385,7 @@ Public Class frmCyreRel
       pic.Width = CInt(PanelPic.Height * arBmp)
       pic.Image = bmp
     End If
+    If OldImage IsNot Nothing Then OldImage.Dispose()
 
     ' Restores the rate saved by CpuRequest once its deadline has passed. Clearing _OldCpuDxTime
     ' lets the next request save a new rate.
@@ -441,8 +446,8 @@ Public Class frmCyreRel
     CpuRequest(5)
     ' A missing category becomes an empty string.
     If String.IsNullOrEmpty(value) Then value = ""
-    ' hh is the 12-hour clock. A photo taken at 14:05:09 gets the time part 02-05-09.
-    NewFileName = Now.ToString("yyyy-MM-dd_hh-mm-ss")
+    ' HH is the 24-hour clock. A photo taken at 14:05:09 gets the time part 14-05-09.
+    NewFileName = Now.ToString("yyyy-MM-dd_HH-mm-ss")
     ' The watermark is drawn into pic.Image itself, so the frame on screen carries it too.
     Bmp = Graphics.FromImage(pic.Image)
     Try

@@ -35,7 +35,7 @@ Public Class frmEditor
         With Me.rtb
             .Font = New Font("ARIAL", 14, FontStyle.Regular, GraphicsUnit.Point)
         End With
-        Me.tsCmbFontSize.Text = Me.Font.Size.ToString
+        Me.tsCmbFontSize.Text = Me.rtb.Font.Size.ToString
     End Sub
 
     Public Property MessageRtb() As [String]
@@ -85,7 +85,8 @@ Public Class frmEditor
 
     ''' <summary>
     ''' One handler serves all three buttons: the style is rebuilt from every checked state, so the
-    ''' selection gets the full combination, not a toggle.
+    ''' selection gets the full combination, not a toggle. A selection of several fonts has no
+    ''' SelectionFont and takes the editor's font.
     ''' </summary>
     Private Sub tsbBold_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbItalic.Click, tsbBold.Click, tsbUnderline.Click
         Dim fs As FontStyle = FontStyle.Regular
@@ -99,7 +100,8 @@ Public Class frmEditor
             fs = fs Or FontStyle.Underline
         End If
 
-        Me.rtb.SelectionFont = New Font(Me.rtb.SelectionFont.Name, Me.rtb.SelectionFont.Size, fs, Me.rtb.SelectionFont.Unit)
+        Dim SelFont As Font = If(Me.rtb.SelectionFont, Me.rtb.Font)
+        Me.rtb.SelectionFont = New Font(SelFont.Name, SelFont.Size, fs, SelFont.Unit)
 
     End Sub
 

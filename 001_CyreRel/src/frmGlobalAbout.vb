@@ -185,11 +185,15 @@ Public Class frmGlobalAbout
     End Sub
 
     Private Sub lblWebLink_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblWebLink.MouseEnter
+        Dim OldFont As Font = lblWebLink.Font
         lblWebLink.Font = New Font(lblWebLink.Font.Name, lblWebLink.Font.Size, FontStyle.Underline, GraphicsUnit.Point)
+        OldFont.Dispose()
     End Sub
 
     Private Sub lblWebLink_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblWebLink.MouseLeave
+        Dim OldFont As Font = lblWebLink.Font
         lblWebLink.Font = New Font(lblWebLink.Font.Name, lblWebLink.Font.Size, FontStyle.Regular, GraphicsUnit.Point)
+        OldFont.Dispose()
     End Sub
 
     Private Sub btnClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClipboard.Click
@@ -208,6 +212,9 @@ Public Class frmGlobalAbout
         ' angle swings between -3600 and 3600 degrees.
         Dim angle As Single = Math.Sin(Now.Ticks / (60 * (10 ^ 8))) * 360 * 10
         Dim mx As New Drawing2D.Matrix
+        ' Each tick replaces the brush, the background and the kept tile, so the old ones are
+        ' disposed.
+        If VBrush IsNot Nothing Then VBrush.Dispose()
         VBrush = New System.Drawing.Drawing2D.LinearGradientBrush(New Point(0, 0), New Point(0, bsize.Height), Color.FromArgb(250, 250, 255), Color.FromArgb(185, 185, 190))
         Dim nb As New Bitmap(bsize.Width, bsize.Height)
         Using g As Graphics = Graphics.FromImage(nb)
@@ -224,10 +231,14 @@ Public Class frmGlobalAbout
                 g.DrawImage(OldBm, New Rectangle(0, 0, b.Width, b.Height), 0, 0, OldBm.Width, OldBm.Height, GraphicsUnit.Pixel, imgAttributes)
             End If
         End Using
+        mx.Dispose()
+        If TableLayoutPanel1.BackgroundImage IsNot Nothing Then TableLayoutPanel1.BackgroundImage.Dispose()
         TableLayoutPanel1.BackgroundImage = b
         ' Keeps this tick's unrotated tile, which the next tick stretches over the whole image at
         ' 85% opacity.
+        If OldBm IsNot Nothing Then OldBm.Dispose()
         OldBm = nb.Clone()
+        nb.Dispose()
     End Sub
 
     Private Sub frmTbeAbout_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged

@@ -5,7 +5,7 @@ Public Class frmInput
 
     ''' <summary>
     ''' Applies one touch-keyboard key: RET appends a line break, CLR empties the box, &lt; drops
-    ''' the last character, anything else is appended.
+    ''' the last character or line break, anything else is appended.
     ''' </summary>
     Sub Key(ByVal value As String)
         If value = "RET" Then
@@ -17,7 +17,7 @@ Public Class frmInput
             ' On empty text the length is -1, so Substring throws and the empty Catch leaves the
             ' box empty.
             Try
-                txtInput.Text = txtInput.Text.Substring(0, txtInput.Text.Length - 1)
+                txtInput.Text = txtInput.Text.Substring(0, txtInput.Text.Length - If(txtInput.Text.EndsWith(vbCrLf), 2, 1))
             Catch
             End Try
         Else

@@ -7,6 +7,9 @@ Public Class frmMessageBox
 
     Public Sub ShowMessage(ByVal Message As String, Optional ByVal AutoUnvisibleSeconds As Integer = 10)
         lblMessage.Text = Message
+        ' A countdown of an earlier message ends here.
+        TimerUnvisible.Enabled = False
+        btnOK.Text = "OK"
 
         ' Zero or negative seconds leaves the timer off and the window stays open.
         If AutoUnvisibleSeconds > 0 Then
@@ -39,6 +42,8 @@ Public Class frmMessageBox
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        ' The countdown stops too, so it does not close the hidden form later.
+        TimerUnvisible.Enabled = False
         Close()
     End Sub
 

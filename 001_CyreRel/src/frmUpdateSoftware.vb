@@ -38,7 +38,7 @@ Public Class frmUpdateSoftware
         End Get
         Set(ByVal value As String)
             _Domain = value
-            _Url = New Uri("http://" & _Domain & "/update.aspx")
+            _Url = New Uri("https://" & _Domain & "/update.aspx")
         End Set
     End Property
     Public Property UpdateCheckActive() As Boolean
@@ -68,6 +68,7 @@ Public Class frmUpdateSoftware
                         If MustCheck = True Then
                             StartCheck()
                         Else
+                            _UpdateCheckActive = False
                             RaiseEvent OnUpdateCheck(False)
                         End If
                     Else
@@ -138,7 +139,7 @@ Public Class frmUpdateSoftware
         WebBrowser1.Visible = False
         btnRestart.Enabled = True
         chkDownload.Enabled = False
-        _Url = New Uri("http://" & _Domain & "/update.aspx")
+        _Url = New Uri("https://" & _Domain & "/update.aspx")
 
         With dgv
             .Dock = DockStyle.Fill
@@ -181,7 +182,7 @@ Public Class frmUpdateSoftware
     Private Sub Log(ByVal Wort As String)
         Dim DebugText As String = ""
 
-        Wort = Wort & Now.ToShortTimeString & "| " & Wort
+        Wort = Now.ToShortTimeString & "| " & Wort
         _liLog.Add(Wort)
 
         If _liLog.Count > 9999 Then
@@ -587,7 +588,9 @@ Public Class frmUpdateSoftware
                     End If
 
                 Catch ex As Exception
-
+                    ' A failed row goes on to the next one at once, as an answer would.
+                    WebResult = ex.Message & " "
+                    Log("Error reading online information: " & ex.Message)
                 End Try
 
                 i += 1
@@ -821,6 +824,8 @@ Public Class frmUpdateSoftware
             End If
         Finally
             If Not g Is Nothing Then g.Dispose()
+            fntView.Dispose()
+            brsrText.Dispose()
         End Try
 
         Return bmp
@@ -934,7 +939,8 @@ Public Class frmUpdateSoftware
                 _NewDownloadedCount += 1
 
             Catch ex As Exception
-
+                ' The outer handler marks the row and logs the error.
+                Throw
             End Try
 
         Catch ex As Exception
@@ -1040,6 +1046,7 @@ Public Class frmUpdateSoftware
             Select Case MsgBox("By checking this beta-option you recognize that this versions can be buggy and it is possible to destroy your data!" & vbCrLf & "Accept?", MsgBoxStyle.YesNo)
                 Case MsgBoxResult.No
                     chkBeta.Checked = False
+                    Exit Sub
             End Select
 
 

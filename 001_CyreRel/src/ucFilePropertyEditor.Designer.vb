@@ -142,7 +142,7 @@ Partial Class ucFilePropertyEditor
         '
         'DateTimePicker1
         '
-        Me.DateTimePicker1.CustomFormat = "dd.MM yyyy  hh:mm:ss"
+        Me.DateTimePicker1.CustomFormat = "dd.MM yyyy  HH:mm:ss"
         Me.DateTimePicker1.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DateTimePicker1.Location = New System.Drawing.Point(93, 138)
         Me.DateTimePicker1.Name = "DateTimePicker1"

@@ -160,7 +160,14 @@ Public Class ucFilePropertyEditor
                 Dim LKey As String = p.Name
                 ' The property name is its own fallback when no translation exists.
                 LKey = cLanguage.GetWord(LKey, LKey)
-                Dim LValue As String = p.GetValue(Lfi.Item(0), Nothing).ToString
+                Dim LValue As String
+                Try
+                    LValue = p.GetValue(Lfi.Item(0), Nothing).ToString
+                Catch ex As Exception
+                    ' A file deleted or moved since it was chosen has no length, for example.
+                    LValue = ""
+                    ReadFileInfo = 100
+                End Try
                 dgvFile.Rows.Add(LKey, LValue)
             Next
         End If
@@ -191,8 +198,8 @@ Public Class ucFilePropertyEditor
                 Dim LValue As Object
                 Try
                     LValue = db.Read(s)
-                    s = cLanguage.GetWord(s, s)
-                    dgvPerson.Rows.Add(s, LValue)
+                    ' The row keeps its column name, so the write finds it in any language.
+                    dgvPerson.Rows(dgvPerson.Rows.Add(cLanguage.GetWord(s, s), LValue)).Tag = s
                 Catch ex As Exception
                     LErrorNumber = 1000
                 End Try
@@ -200,8 +207,7 @@ Public Class ucFilePropertyEditor
         Else
             '### Datensatz läd nicht also anlegen
             For Each s As String In Header
-                s = cLanguage.GetWord(s, s)
-                dgvPerson.Rows.Add(s, "")
+                dgvPerson.Rows(dgvPerson.Rows.Add(cLanguage.GetWord(s, s), "")).Tag = s
             Next
         End If
         Return LErrorNumber
@@ -241,6 +247,7 @@ Public Class ucFilePropertyEditor
                         picPreview.Left = (picPreview.Parent.Width - picPreview.Width) / 2
 
                     End If
+                    If picPreview.Image IsNot Nothing Then picPreview.Image.Dispose()
                     picPreview.Image = bmp
                     rtbPreview.Visible = False
                     picPreview.Visible = True
@@ -389,13 +396,12 @@ Public Class ucFilePropertyEditor
                 If s = "pfilefullname" Then EnableAdding = False
                 If s = "pid" Then EnableAdding = False
                 If EnableAdding Then
-                    Dim LKey As String = cLanguage.GetWord(s, s)
                     Dim LValue As Object = Nothing
                     For i As Integer = 0 To dgvPerson.Rows.Count - 1
-                        ' Person rows are matched by their translated caption, not by column name,
-                        ' so this only finds values while the language is the one used to fill the
-                        ' grid. If several rows match, the last one wins.
-                        If dgvPerson.Rows(i).Cells.Item("dgvPersonKey").Value = LKey Then
+                        ' Person rows are matched by the column name that ReadPerson keeps in
+                        ' their Tag, not by the translated caption, so a language change since
+                        ' the read loses no value. If several rows match, the last one wins.
+                        If dgvPerson.Rows(i).Tag = s Then
                             LValue = dgvPerson.Rows(i).Cells.Item("dgvPersonValue").Value
                         End If
                     Next
@@ -421,30 +427,40 @@ Public Class ucFilePropertyEditor
         If Not fi.Exists Then
             Exit Function
         End If
-        Dim exif As New ExifWorks(fi.FullName)
-        ' Passing the string vbCrLf where String.Split expects Char uses only its first character,
-        ' vbCr, so each piece after the first keeps a leading vbLf; the next key clean-up removes
-        ' it.
-        Dim ls() As String = exif.ToString.Split(vbCrLf)
+        Dim exif As ExifWorks = Nothing
+        Try
+            exif = New ExifWorks(fi.FullName)
+            ' Passing the string vbCrLf where String.Split expects Char uses only its first character,
+            ' vbCr, so each piece after the first keeps a leading vbLf; the next key clean-up removes
+            ' it.
+            Dim ls() As String = exif.ToString.Split(vbCrLf)
 
-        Dim LKey As String
-        Dim LValue As String
+            Dim LKey As String
+            Dim LValue As String
 
-        For i As Integer = 0 To ls.Length - 1
-            Dim s As String = ls(i)
+            For i As Integer = 0 To ls.Length - 1
+                Dim s As String = ls(i)
+                ' A line without a colon, such as an empty line or the rest of a value that spans
+                ' lines, holds no tag.
+                If Not s.Contains(":") Then Continue For
 
-            ' Tabs and stray line breaks are stripped from the key so it can be looked up in
-            ' cLanguage.
-            LKey = s.Split(":")(0)
-            LKey = LKey.Replace(vbLf, "").Replace(vbCr, "").Replace(vbTab, "")
+                ' Tabs and stray line breaks are stripped from the key so it can be looked up in
+                ' cLanguage.
+                LKey = s.Split(":")(0)
+                LKey = LKey.Replace(vbLf, "").Replace(vbCr, "").Replace(vbTab, "")
 
-            LKey = cLanguage.GetWord(LKey, LKey)
-            ' The value is only the text between the first and second colon, so "a: b: c" yields
-            ' "b".
-            LValue = s.Split(":")(1).Trim
-            dgvExif.Rows.Add(LKey, LValue)
-        Next i
-        exif.Dispose()
+                LKey = cLanguage.GetWord(LKey, LKey)
+                ' The value is only the text between the first and second colon, so "a: b: c" yields
+                ' "b".
+                LValue = s.Split(":")(1).Trim
+                dgvExif.Rows.Add(LKey, LValue)
+            Next i
+        Catch ex As Exception
+            ' A file that the EXIF reader cannot parse marks the read as failed.
+            ReadExif = 100000
+        Finally
+            If exif IsNot Nothing Then exif.Dispose()
+        End Try
     End Function
 
     Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TsBtnPin.Click

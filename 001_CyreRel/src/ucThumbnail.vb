@@ -300,13 +300,16 @@ Public Class ucThumbnail
                 ImgSize.Height = imgListImages.ImageSize.Height
                 ImgSize.Width = ImgSize.Height * (Img.Width / Img.Height)
             End If
-            Img = CreateReScaledImage(Img, ImgSize)
+            Using Loaded As Drawing.Bitmap = Img
+                Img = CreateReScaledImage(Loaded, ImgSize)
+            End Using
             Dim bm As Bitmap = New Bitmap(imgListImages.ImageSize.Width, imgListImages.ImageSize.Height, Drawing.Imaging.PixelFormat.Format32bppArgb)
 
             Using memoryimage As Graphics = Graphics.FromImage(bm)
                 memoryimage.Clear(Drawing.Color.Transparent)
                 memoryimage.DrawImage(Img, (bm.Width - Img.Width) \ 2, (bm.Height - Img.Height) \ 2)
             End Using
+            Img.Dispose()
 
             ' The key is the full path. Tag keeps the FileInfo for deleting, notes and
             ' OnImageClick. The name shows only as a tooltip.
@@ -321,10 +324,12 @@ Public Class ucThumbnail
 
     ''' <summary>
     ''' Worker calls are posted to the UI thread with BeginInvoke. Descending order inserts at the
-    ''' front, reversing the order in which files arrive.
+    ''' front, reversing the order in which files arrive. A post that arrives after the category
+    ''' has changed belongs to a stopped loader and is dropped.
     ''' </summary>
     Private Sub AddImageInLv(ByVal item As ListViewItem, ByVal key As String, ByVal bm As Bitmap)
         If Me.InvokeRequired Then BeginInvoke(New AddItemInLvDelegate(AddressOf AddImageInLv), New Object() {item, key, bm}) : Exit Sub
+        If CType(item.Tag, FileInfo).Directory.Name <> Me.Categorie Then bm.Dispose() : Exit Sub
         Me.imgListImages.Images.Add(key, bm)
         If _SortAsc Then
             Me.lvImages.Items.Add(item)
@@ -364,8 +369,9 @@ Public Class ucThumbnail
                 ' Any file counts, not only JPEGs.
                 If DirInfo.GetFiles().Length > 0 Then
                     Try
-                        bm = LoadBitmapWithoutLock(DirInfo.GetFiles()(0).FullName, True)
-                        bm = CreateReScaledImage(bm, thsize)
+                        Using Loaded As Bitmap = LoadBitmapWithoutLock(DirInfo.GetFiles()(0).FullName, True)
+                            bm = CreateReScaledImage(Loaded, thsize)
+                        End Using
                     Catch ex As Exception
                         bm = Nothing
                     End Try
@@ -459,10 +465,12 @@ Public Class ucThumbnail
     End Sub
 
     ''' <summary>
-    ''' The handler is attached every time editing starts and removed when Enter is released.
+    ''' The handler is attached every time editing starts and removed when Enter is released. The
+    ''' grid reuses its text box, so a handler left by an edit that ended otherwise is removed first.
     ''' </summary>
     Private Sub dgvCategories_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvCategories.EditingControlShowing
         Dim eB As TextBox = CType(e.Control, TextBox)
+        RemoveHandler eB.KeyUp, AddressOf dgvCategories_EditingControlKeyUp
         AddHandler eB.KeyUp, AddressOf dgvCategories_EditingControlKeyUp
     End Sub
 
@@ -667,6 +675,7 @@ Public Class ucThumbnail
     ''' selected, the editor opens empty.
     ''' </summary>
     Private Sub btnEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditor.Click
+        If Not fEditor Is Nothing Then fEditor.Close() : fEditor.Dispose()
         fEditor = New frmEditor
         Dim sReadfile As String = ""
         Dim fi As FileInfo

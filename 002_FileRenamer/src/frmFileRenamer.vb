@@ -157,8 +157,8 @@ Public Class frmFileRenamer
         End If
 
         ' With no "*" at either end, every occurrence of mask1 is replaced, and this match is
-        ' case-sensitive.
-        Return FileName.Replace(txtMask1.Text, txtMask2.Text)
+        ' case-sensitive. An empty mask1 leaves the name as it is.
+        Return Replace(FileName, txtMask1.Text, txtMask2.Text)
 
     End Function
 
@@ -191,11 +191,12 @@ Public Class frmFileRenamer
 
                     ' Order matters: any old backup is removed first so that an existing
                     ' destination can be moved to ".bak" before the source takes its name. Only
-                    ' one backup per destination is kept.
+                    ' one backup per destination is kept. A new name that differs only in case is
+                    ' the source itself where names match without case, and is not backed up.
                     If bakFileNameInfo.Exists Then
                         bakFileNameInfo.Delete()
                     End If
-                    If newFileNameInfo.Exists Then
+                    If newFileNameInfo.Exists AndAlso Not String.Equals(newFileNameInfo.FullName, oldFileNameInfo.FullName, StringComparison.OrdinalIgnoreCase) Then
                         IO.File.Move(newFileNameInfo.FullName, bakFileNameInfo.FullName)
                     End If
 
@@ -205,13 +206,13 @@ Public Class frmFileRenamer
                     IO.File.Move(oldFileNameInfo.FullName, newFileNameInfo.FullName)
 
                     oldFileNameInfo = New IO.FileInfo(oldFileNameInfo.FullName)
-                    ' A row that fails keeps CHANGED, because the exception is swallowed and the
-                    ' loop goes on with the next row.
                     If newFileNameInfo.Exists Then
                         Me.dgv.Rows(t).Cells("dgv_state").Value = "DONE"
                     End If
 
                 Catch ex As Exception
+                    ' A row that fails shows its error, and the loop goes on with the next row.
+                    Me.dgv.Rows(t).Cells("dgv_state").Value = "ERROR: " & ex.Message
                 End Try
 
             End If

@@ -1,5 +1,6 @@
 ' Stand-in for the online update server, which is not to be had here. Started with a folder of
-' offered files and the address to listen on (for example http://127.0.0.1:8080/update/), it
+' offered files and the address to listen on (for example https://localhost:8443/update/, with
+' the port's certificate in ~/.config/.mono/httplistener as Mono's HttpListener wants it), it
 ' answers the update dialog's GET .../update.aspx: where the folder holds a file named like the
 ' module that ModuleInfo_FileName names, it returns that file's version, link, size and hash,
 ' else nothing; it serves the offered files at .../files/<name>.
@@ -34,7 +35,7 @@ Public Module modUpdateServer
             Dim Offered As IO.FileInfo = OfferedFile(Folder, QueryValue(Context.Request.Url.Query, "ModuleInfo_FileName"))
             Dim Body As String = ""
             If Offered IsNot Nothing Then
-                Dim Link As String = "http://" & Context.Request.Url.Authority & BasePath & "files/" & Uri.EscapeDataString(Offered.Name)
+                Dim Link As String = Context.Request.Url.Scheme & "://" & Context.Request.Url.Authority & BasePath & "files/" & Uri.EscapeDataString(Offered.Name)
                 Body = "Online_Version=" & FileVersionInfo.GetVersionInfo(Offered.FullName).ProductVersion & ";" &
                        "Online_Link=" & Link & ";" &
                        "Online_FileSize=" & Offered.Length & ";" &

@@ -120,13 +120,15 @@ Namespace TB.DataBase
                 Dim result As Boolean = False
                 Try
                     ' Both branches build a new command. The only difference is that changed SQL
-                    ' first closes the connection.
+                    ' first closes the connection. The same SQL closes the earlier reader, because
+                    ' the connection takes one open reader at a time.
                     If OldSql <> SQL Then
                         If DbConn IsNot Nothing AndAlso DbConn.State <> ConnectionState.Closed Then
                             DbConn.Close()
                         End If
                         DbCmd = New OleDbCommand(SQL, DbConn)
                     Else
+                        If DbReader IsNot Nothing Then DbReader.Close()
                         DbCmd = New OleDbCommand(SQL, DbConn)
                     End If
                     ' Opens only when needed, because Open on an already open connection throws.
@@ -135,6 +137,8 @@ Namespace TB.DataBase
                     OldSql = SQL
                     result = True
                 Catch ex As Exception
+                    ' No reader is left for MoveNext to read.
+                    DbReader = Nothing
                 End Try
                 Return result
             End Function
@@ -145,7 +149,8 @@ Namespace TB.DataBase
             ''' <returns>Sind keine Elemente mehr vorhanden, stehen False heraus</returns>
             ''' <remarks></remarks>
             Public Function MoveNext() As Boolean
-                ' StartRead must have succeeded first, because before that the reader is Nothing.
+                ' Without a reader from a successful StartRead there is nothing to read.
+                If DbReader Is Nothing Then Return False
                 Return DbReader.Read
             End Function
 
@@ -185,6 +190,7 @@ Namespace TB.DataBase
                 ' The passed SQL is only used to find the table name, which is the word after
                 ' "FROM ". The command text itself is replaced further down.
                 Dim startIndex As Integer = SQL.ToUpper.IndexOf("FROM ")
+                If startIndex < 0 Then Return False
                 If startIndex > 0 Then
                     startIndex = startIndex + "FROM ".Length
                 End If
@@ -202,14 +208,16 @@ Namespace TB.DataBase
                     End If
                 End If
                 OldSql = SQL
+                ' A reader left open by GetHeaders or StartRead would block the insert.
+                If DbReader IsNot Nothing Then DbReader.Close()
                 DbCmd = New OleDbCommand(SQL, DbConn)
 
                 Dim strKey As String
                 For Each strKey In diParam.Keys
                     If TypeOf diParam(strKey) Is Date Then
-                        ' Dates are passed as text in day/month/year form with 24-hour time, not
-                        ' as a date parameter.
-                        DbCmd.Parameters.AddWithValue(strKey, CType(diParam(strKey), Date).ToString("dd/MM/yyyy HH:mm:ss"))
+                        ' Dates are passed as text in year-month-day form with 24-hour time, which
+                        ' reads the same whatever the regional settings, not as a date parameter.
+                        DbCmd.Parameters.AddWithValue(strKey, CType(diParam(strKey), Date).ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture))
                     Else
                         DbCmd.Parameters.AddWithValue(strKey, diParam(strKey))
                     End If

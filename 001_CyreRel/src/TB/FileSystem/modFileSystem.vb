@@ -220,10 +220,11 @@ Public Module modFileSystem
     End Function
 
     ''' <summary>
-    ''' FileMode.Open never creates a file, so a missing file throws.
+    ''' FileMode.Open never creates a file, so a missing file throws. The file is opened for reading
+    ''' only.
     ''' </summary>
     Public Function LoadFileAsByteArray(ByVal FileName As String) As Byte()
-        Dim fs As New System.IO.FileStream(FileName, IO.FileMode.Open)
+        Dim fs As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
         Dim binR As New System.IO.BinaryReader(fs)
         LoadFileAsByteArray = binR.ReadBytes(fs.Length)
         binR.Close()
@@ -309,12 +310,14 @@ Public Module modFileSystem
             Pt = Marshal.AllocCoTaskMem(Length)
             Marshal.Copy(NewData, 0, Pt, Length)
             Marshal.Copy(Pt, arr, 0, Length)
+            Marshal.FreeCoTaskMem(Pt)
 
             Dim fs As New IO.FileStream(DateiName, IO.FileMode.Create)
             Dim binW As New System.IO.BinaryWriter(fs)
             binW.Write(arr)
             binW.Close()
             fs.Close()
+            Return True
         End If
     End Function
     Public Function SaveFile2(ByVal DateiName As String, ByRef Data As Object, Optional ByVal OverWrite As Boolean = True) As Boolean
@@ -330,10 +333,13 @@ Public Module modFileSystem
         If Data Is Nothing Then
             Kill(DateiName)
         Else
-            Dim fs As New IO.FileStream(DateiName, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Dim fs As New IO.FileStream(DateiName, IO.FileMode.Create, IO.FileAccess.Write)
             Dim bnFormater As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
-            bnFormater.Serialize(fs, Data)
-            fs.Close()
+            Try
+                bnFormater.Serialize(fs, Data)
+            Finally
+                fs.Close()
+            End Try
         End If
         Return True
     End Function

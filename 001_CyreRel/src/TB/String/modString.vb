@@ -121,8 +121,9 @@ Module modString
             StartIndex = FoundStart
             Return Result
         End If
-        ' The search for EndString begins one character after the end of StartString.
-        FoundEnd = FoundStart + StartString.Length + 1
+        ' The search for EndString begins right after StartString, so an EndString that follows at
+        ' once gives an empty result.
+        FoundEnd = FoundStart + StartString.Length
 
         If FoundEnd > BaseString.Length - 1 Then
             FoundEnd = BaseString.Length - 1
@@ -158,10 +159,10 @@ Module modString
         Return Result
     End Function
     ''' <summary>
-    ''' Nothing returns an empty string. Any other result ends with an extra space.
+    ''' Nothing or an empty word returns an empty string. Any other result ends with an extra space.
     ''' </summary>
     Public Function FirstLetterUpperCase(ByVal Word As String) As String
-        If Word Is Nothing Then
+        If String.IsNullOrEmpty(Word) Then
             Return ""
         Else
             Return String.Format("{0}{1} ", Word.Chars(0).ToString.ToUpper, Word.Substring(1))

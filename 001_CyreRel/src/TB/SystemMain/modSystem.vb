@@ -33,11 +33,13 @@ Public Module modSystem
             ' the key cannot be opened, the exception is caught and False is returned.
             regKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
 
-            If regKey.GetValue(Application.ProductName) Is Nothing Then
-                'kein startup
-            Else
-                Return True
-            End If
+            Using regKey
+                If regKey.GetValue(Application.ProductName) Is Nothing Then
+                    'kein startup
+                Else
+                    Return True
+                End If
+            End Using
 
         Catch ex As Exception
 
@@ -52,19 +54,22 @@ Public Module modSystem
         Try
             regKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
 
-            Dim tmp As String = "0"
-            If Active Then
-                ' The quotes keep a path with spaces as one argument. The program receives
-                ' /autorun=1 when started from this entry.
-                tmp = """" & Application.ExecutablePath & """ /autorun=1"
-                regKey.SetValue(Application.ProductName, tmp, RegistryValueKind.String)
-            Else
-                ' False means a missing value is not treated as an error.
-                regKey.DeleteValue(Application.ProductName, False)
-            End If
+            Using regKey
+                Dim tmp As String = "0"
+                If Active Then
+                    ' The quotes keep a path with spaces as one argument. The program receives
+                    ' /autorun=1 when started from this entry.
+                    tmp = """" & Application.ExecutablePath & """ /autorun=1"
+                    regKey.SetValue(Application.ProductName, tmp, RegistryValueKind.String)
+                Else
+                    ' False means a missing value is not treated as an error.
+                    regKey.DeleteValue(Application.ProductName, False)
+                End If
+            End Using
 
         Catch ex As Exception
-
+            ' 0 means done; a key that cannot be opened or written gives -1.
+            Return -1
         End Try
     End Function
 
