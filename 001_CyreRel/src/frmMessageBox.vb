@@ -16,8 +16,6 @@ Public Class frmMessageBox
             UnvisibleTime = AutoUnvisibleSeconds
 
             If AutoUnvisibleSeconds > -1 Then TimerUnvisible.Enabled = True
-
-            btnOK.Text = "OK"
         End If
         Me.Show()
 
