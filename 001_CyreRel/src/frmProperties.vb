@@ -17,7 +17,7 @@ Public Class frmProperties
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
+    Private Sub btnUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdate.Click
         RaiseEvent ExecuteCommand("Update", "Show")
     End Sub
 

@@ -463,7 +463,7 @@ Public Class ucFilePropertyEditor
         End Try
     End Function
 
-    Private Sub ToolStripButton2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TsBtnPin.Click
+    Private Sub TsBtnPin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TsBtnPin.Click
         If TsBtnPin.Tag = "PINNED" Then
             'pin meldung abarbeiten - es könnte auch status = running sein
             TsBtnPin.Tag = "NOT PINNED"
@@ -585,7 +585,7 @@ Public Class ucFilePropertyEditor
         TimerWritePerson.Enabled = True
     End Sub
 
-    Private Sub TimerWriteData_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerWriteDatabase.Tick
+    Private Sub TimerWriteDatabase_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerWriteDatabase.Tick
         TimerWriteDatabase.Enabled = False
         RefreshWorkingState(WorkingStateEnum.On)
         Dim Ret As Integer = WriteDatabaseNow()

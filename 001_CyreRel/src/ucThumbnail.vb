@@ -680,7 +680,7 @@ Public Class ucThumbnail
         Dim sReadfile As String = ""
         Dim fi As FileInfo
         Try
-            AddHandler fEditor.OnEndEdit, AddressOf cImageDescriptor_OnEndEdit
+            AddHandler fEditor.OnEndEdit, AddressOf fEditor_OnEndEdit
             fi = CType(lvImages.SelectedItems(0).Tag, FileInfo)
             fi = New FileInfo(fi.FullName & ".txt")
             If fi.Exists Then sReadfile = My.Computer.FileSystem.ReadAllText(fi.FullName, System.Text.Encoding.Unicode)
@@ -692,7 +692,7 @@ Public Class ucThumbnail
         fEditor.Show()
     End Sub
 
-    Private Sub cImageDescriptor_OnEndEdit(ByVal value As String)
+    Private Sub fEditor_OnEndEdit(ByVal value As String)
         Dim sReadfile As String = ""
         Dim fi As FileInfo = New FileInfo("noname.txt")
         Try

@@ -70,7 +70,7 @@ Public Class frmFileRenamer
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefreshFolder.Click
+    Private Sub btnRefreshFolder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefreshFolder.Click
         RefreshFolders()
     End Sub
 
