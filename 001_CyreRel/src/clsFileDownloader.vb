@@ -52,7 +52,7 @@ Public Class clsFileDownloader
             End If
          Loop Until CurrentBytesRead <= 0
       Catch ex As Exception
-         Debug.WriteLine("clsAsyncFileDownloader:ReadFileFromWebSite:" & ex.Message & " url=" & Url)
+         Debug.WriteLine("clsFileDownloader:ReadFileFromWebSite:" & ex.Message & " url=" & Url)
       Finally
          If rStream IsNot Nothing Then rStream.Close()
          If wResponse IsNot Nothing Then wResponse.Close()

@@ -2,7 +2,7 @@ Imports System.Web.UI
 
 Public Class clsUpdateFunctions
    Inherits Page
-   Public Function PP(ByVal Wort As String) As String
+   Public Function PrettyPrint(ByVal Wort As String) As String
       ' Prettyprinter
       If String.IsNullOrEmpty(Wort) = True Then
          Return ""
@@ -10,7 +10,7 @@ Public Class clsUpdateFunctions
          Return Wort
       End If
    End Function
-   Public Function PP(ByVal Ver As System.Version) As String
+   Public Function PrettyPrint(ByVal Ver As System.Version) As String
       ' Prettyprinter
       If Ver Is Nothing Then
          Return New Version(0, 0, 0, 0).ToString
@@ -18,7 +18,7 @@ Public Class clsUpdateFunctions
          Return Ver.ToString
       End If
    End Function
-   Public Function PP(ByVal Obj As Object) As String
+   Public Function PrettyPrint(ByVal Obj As Object) As String
       ' Prettyprinter
       If Obj Is Nothing Then
          Return ""

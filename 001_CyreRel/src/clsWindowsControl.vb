@@ -109,7 +109,7 @@ Public Class clsWindowsControl
          ' back as a Version too.
          If WriteDataFromTextBoxToClass = False Then
             'read daten
-            tbData.Text = cFunctions.PP(ObjectValue)
+            tbData.Text = cFunctions.PrettyPrint(ObjectValue)
          ElseIf fiChild.FieldType Is GetType(System.Version) Then
             'write daten
             fiChild.SetValue(fiMain.GetValue(myUpdateInfo), cFunctions.VersionParser(tbData.Text))
@@ -171,8 +171,8 @@ Public Class clsWindowsControl
          With SoftwareInfo
             .BaseDirectory = BaseDirectory.FullName
             .FileName = fi.FullName
-            .Title = cFunctions.PP(Info.FileDescription)
-            .Comments = cFunctions.PP(Info.Comments)
+            .Title = cFunctions.PrettyPrint(Info.FileDescription)
+            .Comments = cFunctions.PrettyPrint(Info.Comments)
             .ProductVersion = cFunctions.VersionParser(Info.ProductVersion)
             .AssemblyVersion = New System.Version(0, 0, 0, 0)
             .History = GetHistoryForFile(fi)

@@ -255,17 +255,17 @@ Public Class frmUpdateSoftware
     Private Sub TimerCheck_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerCheck.Tick
         If _ActiveCalcFlag = True Then Exit Sub
 
-        Dim _Running As Boolean
+        Dim Running As Boolean
 
         Select Case _Progress
             Case ProgressEnum.None, ProgressEnum.Finished
-                _Running = False
+                Running = False
 
             Case Else
-                _Running = True
+                Running = True
         End Select
 
-        If _Running = False Then
+        If Running = False Then
             If Me.Visible = True Then Windows.Forms.Cursor.Current = Cursors.Default
             UpdateCheckActive = False
         Else
@@ -398,9 +398,9 @@ Public Class frmUpdateSoftware
 
         RaiseEvent OnDeviceRequest(Produktcode, ProductName, Version)
 
-        _UpdateInfo.DeviceInfo.PersonalCode = cUpdateFunctions.PP(Produktcode)
+        _UpdateInfo.DeviceInfo.PersonalCode = cUpdateFunctions.PrettyPrint(Produktcode)
         _UpdateInfo.DeviceInfo.Version = cUpdateFunctions.VersionParser(Version)
-        _UpdateInfo.DeviceInfo.Name = cUpdateFunctions.PP(ProductName)
+        _UpdateInfo.DeviceInfo.Name = cUpdateFunctions.PrettyPrint(ProductName)
     End Sub
     Private Sub Msg(ByVal Text As String)
         If Me.Visible = True Then
@@ -431,7 +431,7 @@ Public Class frmUpdateSoftware
         Dim DebugMode As Boolean = False
 
         Dim vOnlineVersion As Version
-        Dim sOnlneLink As String = ""
+        Dim sOnlineLink As String = ""
         Dim iOnlineFileSize As Integer
         Dim sOnlineHash As String
         Dim vLocalVersion As Version
@@ -515,7 +515,7 @@ Public Class frmUpdateSoftware
                         dgv.Rows(i).Cells("dgv_stateimage").Value = imgInfo.Images("NoInfoIcon.png")
                     Else
                         vOnlineVersion = cUpdateFunctions.VersionParser(CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Version=", ";"))
-                        sOnlneLink = CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Link=", ";")
+                        sOnlineLink = CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Link=", ";")
                         iOnlineFileSize = CInt(TB.Math.modMath.myVal(CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_FileSize=", ";")))
                         sOnlineHash = CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Hash=", ";")
                         Try
@@ -525,7 +525,7 @@ Public Class frmUpdateSoftware
 
                             isUsable = True
 
-                            If sOnlneLink.Length <= 0 Then
+                            If sOnlineLink.Length <= 0 Then
                                 isUsable = False
                                 StatusPicture = "NoInfoIcon.png"
                             End If
@@ -535,7 +535,7 @@ Public Class frmUpdateSoftware
                                 StatusPicture = "NoInfoIcon.png"
                             End If
 
-                            If sOnlneLink.Contains(_BetaWord) And chkBeta.Checked = False Then
+                            If sOnlineLink.Contains(_BetaWord) And chkBeta.Checked = False Then
                                 isUsable = False
                             End If
 
@@ -551,8 +551,8 @@ Public Class frmUpdateSoftware
                             End If
 
                             If isUsable = True Then
-                                dgv.Rows(i).Cells("dgv_onlinelink").Value = sOnlneLink
-                                dgv.Rows(i).Cells("dgv_progress").ToolTipText = sOnlneLink
+                                dgv.Rows(i).Cells("dgv_onlinelink").Value = sOnlineLink
+                                dgv.Rows(i).Cells("dgv_progress").ToolTipText = sOnlineLink
 
                                 dgv.Rows(i).Cells("dgv_filesize").Value = CyreRel.TB.Math.modMath.BytesToKbMbGb(iOnlineFileSize)
                                 dgv.Rows(i).Cells("dgv_filesize").Tag = iOnlineFileSize
@@ -565,7 +565,7 @@ Public Class frmUpdateSoftware
                                 Else
                                     StatusPicture = "InfoIcon.png"
                                 End If
-                                If sOnlneLink.Contains(_BetaWord) = True Then
+                                If sOnlineLink.Contains(_BetaWord) = True Then
                                     StatusPicture = "BetaIcon.png"
                                 End If
 

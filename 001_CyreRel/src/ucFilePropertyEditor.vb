@@ -81,7 +81,7 @@ Public Class ucFilePropertyEditor
 
     Private Function ReadDataNow(ByVal Lfi As Generic.List(Of System.IO.FileInfo)) As Integer
         If _Init <> TB.Enumerations.InitializeEnum.Initialized Then
-            ' -99999 means not initialized; ReadDatbase also returns -99998 when the database file
+            ' -99999 means not initialized; ReadDatabase also returns -99998 when the database file
             ' is missing.
             Return -99999
         End If
@@ -91,13 +91,13 @@ Public Class ucFilePropertyEditor
         If IsNothing(Lfi) OrElse Lfi.Count = 0 Then
             ' Only zero versus nonzero is tested by the caller, so combining the codes with Or
             ' keeps just the fact that some part failed.
-            ReadDataNow = ReadDataNow Or ReadDatbase(Nothing)
+            ReadDataNow = ReadDataNow Or ReadDatabase(Nothing)
             ReadDataNow = ReadDataNow Or ReadFileInfo(Nothing)
             ReadDataNow = ReadDataNow Or ReadPreview(Nothing)
             ReadDataNow = ReadDataNow Or ReadPerson(Nothing)
             ReadDataNow = ReadDataNow Or ReadExif(Nothing)
         Else
-            ReadDataNow = ReadDataNow Or ReadDatbase(Lfi.Item(0))
+            ReadDataNow = ReadDataNow Or ReadDatabase(Lfi.Item(0))
             ReadDataNow = ReadDataNow Or ReadFileInfo(Lfi.Item(0))
             ReadDataNow = ReadDataNow Or ReadPreview(Lfi.Item(0))
             ReadDataNow = ReadDataNow Or ReadPerson(Lfi.Item(0))
@@ -107,7 +107,7 @@ Public Class ucFilePropertyEditor
 
     End Function
 
-    Private Function ReadDatbase(ByVal fi As System.IO.FileInfo) As Integer
+    Private Function ReadDatabase(ByVal fi As System.IO.FileInfo) As Integer
         If _Init <> TB.Enumerations.InitializeEnum.Initialized Then
             Return -99999
         End If
@@ -118,26 +118,26 @@ Public Class ucFilePropertyEditor
         End If
 
 
-        Dim dbTest As New modDataBase.clsDatabase(_fiDatabase.FullName)
+        Dim db As New modDataBase.clsDatabase(_fiDatabase.FullName)
         Dim SQL As String
         If IsNothing(fi) Then
             SQL = "SELECT * FROM fileproperties WHERE ffilefullname='default'"
         Else
             SQL = "SELECT * FROM fileproperties WHERE ffilefullname='" & Lfi.Item(0).FullName.Replace("'", "''") & "'"
         End If
-        dbTest.StartRead(SQL)
+        db.StartRead(SQL)
         Dim LdbErrorNumber As Integer
         Do
             Try
-                If Not dbTest.MoveNext Then
+                If Not db.MoveNext Then
                     Exit Do
                 End If
-                rtbDescription.Text = dbTest.Read("fdescription")
-                trckRating.Value = dbTest.Read("fpoints")
-                DateTimePicker1.Value = dbTest.Read("fdate")
-                txtAutor.Text = dbTest.Read("fautor")
-                txtCategories.Text = dbTest.Read("fcategorielist")
-                chkMarked.Checked = (dbTest.Read("fmarked") = 1)
+                rtbDescription.Text = db.Read("fdescription")
+                trckRating.Value = db.Read("fpoints")
+                DateTimePicker1.Value = db.Read("fdate")
+                txtAutor.Text = db.Read("fautor")
+                txtCategories.Text = db.Read("fcategorielist")
+                chkMarked.Checked = (db.Read("fmarked") = 1)
             Catch ex As Exception
                 LdbErrorNumber = 1
             End Try
@@ -219,7 +219,7 @@ Public Class ucFilePropertyEditor
         End If
 
 
-        Dim PreviewSuccessfull_ As Boolean = False
+        Dim PreviewSuccessful As Boolean = False
 
         If IsNothing(fi) Then
             rtbPreview.Visible = False
@@ -251,13 +251,13 @@ Public Class ucFilePropertyEditor
                     picPreview.Image = bmp
                     rtbPreview.Visible = False
                     picPreview.Visible = True
-                    PreviewSuccessfull_ = True
+                    PreviewSuccessful = True
                 End If
             Catch ex As Exception
                 ReadPreview = 10000
             End Try
             ' Text preview is the fallback for files that did not load as a bitmap.
-            If Not PreviewSuccessfull_ Then
+            If Not PreviewSuccessful Then
                 Try
                     '### Dateigrßenzugriffsanweisung wurde eingebaut um den Lesevorgang von gerätedateien zu vermeiden!
                     If fi.Length < 1024 * 1024 Then
@@ -346,23 +346,23 @@ Public Class ucFilePropertyEditor
         If _DBLock Then Exit Function
 
         Try
-            Dim dbTest As New modDataBase.clsDatabase(_fiDatabase.FullName)
+            Dim db As New modDataBase.clsDatabase(_fiDatabase.FullName)
             Dim SQL As String
             ' Delete followed by insert replaces the row, so each full file name has at most one
             ' fileproperties row from this method.
             SQL = "DELETE * FROM fileproperties WHERE ffilefullname='" & _Lfi.Item(0).FullName.Replace("'", "''") & "'"
-            dbTest.Delete(SQL)
+            db.Delete(SQL)
 
             SQL = "SELECT * FROM fileproperties"
-            dbTest.AddValue("ffilefullname", _Lfi.Item(0).FullName)
-            dbTest.AddValue("fautor", txtAutor.Text)
-            dbTest.AddValue("fdate", DateTimePicker1.Value)
-            dbTest.AddValue("fdescription", rtbDescription.Text)
-            dbTest.AddValue("fpoints", trckRating.Value)
-            ' Stored as 0 or 1; ReadDatbase treats only 1 as marked.
-            dbTest.AddValue("fmarked", Convert.ToInt32(chkMarked.Checked))
-            dbTest.AddValue("fcategorielist", txtCategories.Text)
-            dbTest.ExecuteAdd(SQL)
+            db.AddValue("ffilefullname", _Lfi.Item(0).FullName)
+            db.AddValue("fautor", txtAutor.Text)
+            db.AddValue("fdate", DateTimePicker1.Value)
+            db.AddValue("fdescription", rtbDescription.Text)
+            db.AddValue("fpoints", trckRating.Value)
+            ' Stored as 0 or 1; ReadDatabase treats only 1 as marked.
+            db.AddValue("fmarked", Convert.ToInt32(chkMarked.Checked))
+            db.AddValue("fcategorielist", txtCategories.Text)
+            db.ExecuteAdd(SQL)
         Catch ex As Exception
             WriteDatabaseNow = 1
         End Try
@@ -379,15 +379,15 @@ Public Class ucFilePropertyEditor
         If _DBLock Then Exit Function
 
         Try
-            Dim dbTest As New modDataBase.clsDatabase(_fiDatabase.FullName)
+            Dim db As New modDataBase.clsDatabase(_fiDatabase.FullName)
             Dim SQL As String
             SQL = "DELETE * FROM personinfo WHERE pfilefullname='" & _Lfi.Item(0).FullName.Replace("'", "''") & "'"
-            dbTest.Delete(SQL)
+            db.Delete(SQL)
 
             Dim Header As Generic.List(Of String)
             SQL = "SELECT * FROM personinfo"
-            Header = dbTest.GetHeaders(SQL)
-            dbTest.AddValue("pfilefullname", _Lfi.Item(0).FullName)
+            Header = db.GetHeaders(SQL)
+            db.AddValue("pfilefullname", _Lfi.Item(0).FullName)
 
             For Each s As String In Header
                 Dim EnableAdding As Boolean = True
@@ -406,10 +406,10 @@ Public Class ucFilePropertyEditor
                         End If
                     Next
                     ' Columns with no grid value are left out of the insert.
-                    If Not IsNothing(LValue) Then dbTest.AddValue(s, LValue)
+                    If Not IsNothing(LValue) Then db.AddValue(s, LValue)
                 End If
             Next
-            dbTest.ExecuteAdd(SQL)
+            db.ExecuteAdd(SQL)
         Catch ex As Exception
             Return 10
         End Try
@@ -541,13 +541,13 @@ Public Class ucFilePropertyEditor
 
         ' The right margin is set equal to the description box's left margin. Example: a page 263
         ' wide with the box at 9 gives 263 - 9 - 9 = 245.
-        Dim rect As Integer = rtbDescription.Left
+        Dim RightMargin As Integer = rtbDescription.Left
         Dim w As Integer = tpDatabase.Width
-        rtbDescription.Width = w - rtbDescription.Left - rect
-        DateTimePicker1.Width = w - DateTimePicker1.Left - rect
-        txtAutor.Width = w - txtAutor.Left - rect
-        trckRating.Width = w - trckRating.Left - rect
-        txtCategories.Width = w - txtCategories.Left - rect
+        rtbDescription.Width = w - rtbDescription.Left - RightMargin
+        DateTimePicker1.Width = w - DateTimePicker1.Left - RightMargin
+        txtAutor.Width = w - txtAutor.Left - RightMargin
+        trckRating.Width = w - trckRating.Left - RightMargin
+        txtCategories.Width = w - txtCategories.Left - RightMargin
     End Sub
 
     Private Sub ToolStrip1_ItemClicked(sender As System.Object, e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked

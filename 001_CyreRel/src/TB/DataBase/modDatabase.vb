@@ -42,11 +42,11 @@ Namespace TB.DataBase
                 If StartRead(SQL) Then
                     Dim I As Integer
                     Dim sbHeaders As New Text.StringBuilder
-                    Dim dbSchvonTable As DataTable = DbReader.GetSchemaTable
-                    For I = 0 To dbSchvonTable.Rows.Count - 1
+                    Dim dbSchemaTable As DataTable = DbReader.GetSchemaTable
+                    For I = 0 To dbSchemaTable.Rows.Count - 1
                         ' The first column of the schema table holds the column name, one row per
                         ' result column. If StartRead fails, the list is empty.
-                        out.Add(CStr(dbSchvonTable.Rows.Item(I).Item(0)))
+                        out.Add(CStr(dbSchemaTable.Rows.Item(I).Item(0)))
                     Next
                 End If
                 Return out
