@@ -97,7 +97,6 @@ Public Class clsLanguage
     End Function
 
     Public Function GetFlagPath(ByVal LanguageShortIndex As String) As String
-        Dim ret As New List(Of String)
         Dim di As New DirectoryInfo(_LanguageDirectory)
 
         If Not di.Exists Then Return ""

@@ -95,8 +95,7 @@ Public Class clsUpdateFunctions
    ''' </summary>
    Private Function DecimalPoint() As String
       Dim Value As Single = 1.1
-      Dim tmp As String = Value.ToString
-      Return tmp.Substring(1, 1)
+      Return Value.ToString.Substring(1, 1)
    End Function
    Private Function RemoveLetters(ByVal Wort As String) As String
       Dim Charset As String = "0123456789.,-+"

@@ -179,7 +179,6 @@ Public Class clsWindowsControl
          End With
       Catch ex As Exception
       End Try
-      Info = Nothing
    End Sub
 
    ''' <summary>

@@ -50,7 +50,6 @@ Public Class frmCyreRel
     Dim myType As Type
     Dim myInterface As Type
     Dim handle As ObjectHandle
-    Dim obj As GlobalInterface
     Assy = [Assembly].LoadFrom(fi.FullName)
 
     'search the in_DirectShow.dll file for IVideoInputInterface and create class instance
@@ -59,8 +58,7 @@ Public Class frmCyreRel
         For Each myInterface In myType.GetInterfaces
           If myInterface.Name = GetType(VideoInputInterface).Name Then
             handle = Activator.CreateInstanceFrom(myType.Assembly.CodeBase, myType.FullName)
-            obj = CType(handle.Unwrap, GlobalInterface)
-            cDx = CType(obj, VideoInputInterface)
+            cDx = CType(handle.Unwrap, VideoInputInterface)
           End If
         Next
       End If
@@ -301,7 +299,6 @@ Public Class frmCyreRel
   Private Sub TimerStart_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerStart.Tick
     TimerStart.Enabled = False
     Dim isOK As Boolean = True
-    Dim Exp As Exception
 
     If Now.Year > 2009 And Now.Month > 3 And Now.Month > CInt(Rnd() * 12) Then
       MsgBox("Bitte software updaten. Die Software wird nun nicht gestartet!")
@@ -319,10 +316,9 @@ Public Class frmCyreRel
         cDx.FrameRateTime = 500               'Die Kamera etwas entlasten
       End If
     Catch ex As Exception
-      Exp = ex
       isOK = False
       Me.TopMost = False
-      fMessageBox.ShowMessage("Error while starting camera: " & Exp.Message, 30)
+      fMessageBox.ShowMessage("Error while starting camera: " & ex.Message, 30)
       Try
         cDx.DisconnectFromCamera()
       Catch Exp2 As Exception
@@ -401,8 +397,6 @@ Public Class frmCyreRel
   End Sub
 
   Private Sub chkTakeFoto_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTakeFoto.CheckedChanged
-    Dim Exp As Exception
-
     If chkTakeFoto.Checked = True Then
       Try
         ' Pausing freezes pic.Image on the captured frame. fInput_OnOk draws on that frame and
@@ -414,7 +408,7 @@ Public Class frmCyreRel
         'Abspielen des Ton-Files
         Try
           My.Computer.Audio.Play(My.Resources.fotoclick, AudioPlayMode.WaitToComplete)
-        Catch Exp
+        Catch
         End Try
         Application.DoEvents()
         ' After more than 600 s since fInput was last shown, the old category text is cleared.
@@ -591,7 +585,6 @@ Public Class frmCyreRel
   Private Sub fProperties_ExecuteCommand(ByVal Key As String, ByVal Value As String)
     Dim Source As String
     Dim Target As String
-    Dim Exp As Exception
     If Key = "Update" And Value = "Show" Then fUpdateSoftware.Show()
 
     If Key = "Register" And Value = "Software" Then
@@ -628,7 +621,7 @@ Public Class frmCyreRel
     If Key = "ShowVideoFormat" Then
       Try
         cDx.ShowFormatDialog()
-      Catch Exp
+      Catch
       End Try
     End If
   End Sub
@@ -713,7 +706,6 @@ Public Class frmCyreRel
   ''' 12:00:00 keeps the slow rate until the first frame after 12:00:10.
   ''' </summary>
   Private Sub CpuRequest(ByVal TimeInSeconds As Integer)
-    Dim E As Exception
     Try
       _OldCpuDate = Now.Add(New TimeSpan(0, 0, TimeInSeconds))
       ' Saves the rate only when nothing is pending. A second request before the restore would
@@ -722,7 +714,6 @@ Public Class frmCyreRel
       cDx.FrameRateTime = 500
       lblWait.Visible = True
     Catch Ex As Exception
-      E = Ex
     End Try
   End Sub
   Private Sub btnBonus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBonus.Click

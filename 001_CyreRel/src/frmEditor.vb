@@ -31,7 +31,7 @@ Public Class frmEditor
         Me.Left = (My.Computer.Screen.Bounds.Width - Me.Width) / 2
         ' Top sits at a quarter of the free height, e.g. (1080 - 250) / 4 = 207.5, rounded to 208
         ' on assignment.
-        Me.Top = ((My.Computer.Screen.Bounds.Height - Me.Height) / 4) * 1
+        Me.Top = (My.Computer.Screen.Bounds.Height - Me.Height) / 4
         With Me.rtb
             .Font = New Font("ARIAL", 14, FontStyle.Regular, GraphicsUnit.Point)
         End With

@@ -220,7 +220,7 @@ Public Class frmGlobalAbout
         Using g As Graphics = Graphics.FromImage(nb)
             g.FillRectangle(VBrush, New Rectangle(0, 0, nb.Width, nb.Height))
         End Using
-        Dim b As New Bitmap(Me.Width \ 1, Me.Height \ 1)
+        Dim b As New Bitmap(Me.Width, Me.Height)
         Using g As Graphics = Graphics.FromImage(b)
             mx.RotateAt(angle, New Point(Me.Width / 2, Me.Height / 2))
             g.Transform = mx

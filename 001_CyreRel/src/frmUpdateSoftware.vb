@@ -753,7 +753,6 @@ Public Class frmUpdateSoftware
 
     End Sub
     Private Sub FillRowWithData(ByRef dgv As DataGridView, ByVal RowIndex As Integer, ByVal Col As Color, ByVal ChildInfo As clsUpdateInfo.SoftwareInfoClass, ByVal Activate As Boolean)
-        Dim i As Integer = RowIndex
         Dim strName As String = ""
         Dim Info As New clsUpdateInfo
         Info.SoftwareInfo = _UpdateInfo.SoftwareInfo
@@ -762,14 +761,14 @@ Public Class frmUpdateSoftware
         Info.ComputerInfo = _UpdateInfo.ComputerInfo
         Info.DeviceInfo = _UpdateInfo.DeviceInfo
 
-        DoColorRow(i, Col, Me.dgv)
+        DoColorRow(RowIndex, Col, Me.dgv)
         Dim FI As New IO.FileInfo(ChildInfo.FileName)
         Dim bmp As Bitmap = TB.Imaging.modImaging.ImageFromAssociatedFile(FI, New Size(24, 24))
-        Me.dgv.Rows(i).Cells("dgv_object").Value = Info
-        Me.dgv.Rows(i).Cells("dgv_number").Value = i + 1
-        Me.dgv.Rows(i).Cells("dgv_use").Value = Activate
-        Me.dgv.Rows(i).Cells("dgv_icon").Value = bmp
-        Me.dgv.Rows(i).Cells("dgv_stateimage").Value = imgInfo.Images("QuestionIcon.png")
+        Me.dgv.Rows(RowIndex).Cells("dgv_object").Value = Info
+        Me.dgv.Rows(RowIndex).Cells("dgv_number").Value = RowIndex + 1
+        Me.dgv.Rows(RowIndex).Cells("dgv_use").Value = Activate
+        Me.dgv.Rows(RowIndex).Cells("dgv_icon").Value = bmp
+        Me.dgv.Rows(RowIndex).Cells("dgv_stateimage").Value = imgInfo.Images("QuestionIcon.png")
 
         If ChildInfo.Title.Length > 0 Then
             strName = ChildInfo.Title
@@ -781,12 +780,12 @@ Public Class frmUpdateSoftware
             End If
         End If
 
-        Me.dgv.Rows(i).Cells("dgv_title").Value = strName
-        Me.dgv.Rows(i).Cells("dgv_description").Value = ChildInfo.Comments
+        Me.dgv.Rows(RowIndex).Cells("dgv_title").Value = strName
+        Me.dgv.Rows(RowIndex).Cells("dgv_description").Value = ChildInfo.Comments
 
-        Me.dgv.Rows(i).Cells("dgv_localversion").Value = ChildInfo.ProductVersion.ToString
-        Me.dgv.Rows(i).Cells("dgv_onlineversion").Value = ""
-        Me.dgv.Rows(i).Cells("dgv_progress").Value = ProgressImage(0)
+        Me.dgv.Rows(RowIndex).Cells("dgv_localversion").Value = ChildInfo.ProductVersion.ToString
+        Me.dgv.Rows(RowIndex).Cells("dgv_onlineversion").Value = ""
+        Me.dgv.Rows(RowIndex).Cells("dgv_progress").Value = ProgressImage(0)
         Log("Reading data: " & strName)
     End Sub
     Private Sub DoColorRow(ByVal RowIndex As Integer, ByVal Col As System.Drawing.Color, ByRef dgv As DataGridView)
@@ -910,12 +909,11 @@ Public Class frmUpdateSoftware
         End If
     End Sub
     Private Sub cDownloader_FileDownloaded(ByVal Index As Integer, ByVal Url As String, ByVal Data() As Byte) Handles cDownloader.FileDownloaded
-        Dim i As Integer = Index
 
         Try
 
 
-            Dim udtUpdate As clsUpdateInfo = dgv.Rows(i).Cells("dgv_object").Value
+            Dim udtUpdate As clsUpdateInfo = dgv.Rows(Index).Cells("dgv_object").Value
             Dim fiUpdate As IO.FileInfo
             Dim strHash As String
 
@@ -924,16 +922,16 @@ Public Class frmUpdateSoftware
                 If fiUpdate.Exists = True Then fiUpdate.Delete()
                 My.Computer.FileSystem.WriteAllBytes(fiUpdate.FullName, Data, False)
                 strHash = CyreRel.TB.FileSystem.modFileSystem.GetMD5Hash(fiUpdate)
-                dgv.Rows(i).Cells("dgv_downloadedhash").Value = strHash
-                Dim strOnlineHash As String = Convert.ToString(dgv.Rows(i).Cells("dgv_onlinehash").Value).Trim
+                dgv.Rows(Index).Cells("dgv_downloadedhash").Value = strHash
+                Dim strOnlineHash As String = Convert.ToString(dgv.Rows(Index).Cells("dgv_onlinehash").Value).Trim
                 If String.IsNullOrEmpty(strHash) OrElse Not String.Equals(strHash.Trim, strOnlineHash, StringComparison.OrdinalIgnoreCase) Then
                     fiUpdate.Delete()
-                    dgv.Rows(i).Cells("dgv_stateimage").Value = imgInfo.Images("ErrorIcon.png")
+                    dgv.Rows(Index).Cells("dgv_stateimage").Value = imgInfo.Images("ErrorIcon.png")
                     Log("Downloaded file does not match the expected hash: " & fiUpdate.Name)
                     Exit Sub
                 End If
-                dgv.Rows(i).Cells("dgv_stateimage").Value = imgInfo.Images("OkDownloadIcon.png")
-                dgv.Rows(i).Cells("dgv_progress").Value = ProgressImage(100)
+                dgv.Rows(Index).Cells("dgv_stateimage").Value = imgInfo.Images("OkDownloadIcon.png")
+                dgv.Rows(Index).Cells("dgv_progress").Value = ProgressImage(100)
 
                 Log("File successful downloaded: " & fiUpdate.Name)
                 _NewDownloadedCount += 1
@@ -945,7 +943,7 @@ Public Class frmUpdateSoftware
 
         Catch ex As Exception
             Try
-                dgv.Rows(i).Cells("dgv_stateimage").Value = imgInfo.Images("ErrorIcon.png")
+                dgv.Rows(Index).Cells("dgv_stateimage").Value = imgInfo.Images("ErrorIcon.png")
                 Log("Errow while downloading file: " & ex.Message)
 
             Catch ex2 As Exception
@@ -959,10 +957,7 @@ Public Class frmUpdateSoftware
         Try
 
 
-            Dim i As Integer
-
-            i = Index
-            dgv.Rows(i).Cells("dgv_progress").Value = ProgressImage(Value)
+            dgv.Rows(Index).Cells("dgv_progress").Value = ProgressImage(Value)
             Application.DoEvents()
 
         Catch ex As Exception

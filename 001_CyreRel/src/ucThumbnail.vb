@@ -475,7 +475,7 @@ Public Class ucThumbnail
     End Sub
 
     Private Sub dgvCategories_EditingControlKeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
-        If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Enter Then
+        If e.KeyCode = Keys.Enter Then
             e.Handled = True
             RemoveTextBoxHandler(sender)
         End If
@@ -693,7 +693,6 @@ Public Class ucThumbnail
     End Sub
 
     Private Sub fEditor_OnEndEdit(ByVal value As String)
-        Dim sReadfile As String = ""
         Dim fi As FileInfo = New FileInfo("noname.txt")
         Try
             If lvImages.SelectedItems.Count = 0 Then Exit Sub

@@ -41,7 +41,6 @@ Namespace TB.DataBase
                 Dim out As New List(Of String)
                 If StartRead(SQL) Then
                     Dim I As Integer
-                    Dim sbHeaders As New Text.StringBuilder
                     Dim dbSchemaTable As DataTable = DbReader.GetSchemaTable
                     For I = 0 To dbSchemaTable.Rows.Count - 1
                         ' The first column of the schema table holds the column name, one row per
@@ -63,7 +62,6 @@ Namespace TB.DataBase
                 If DbConn IsNot Nothing AndAlso DbConn.State <> ConnectionState.Closed Then DbConn.Close()
                 DbConn.Open()
 
-                Dim DBSchvonTable As New OleDbSchemaGuid
                 ' The restriction "TABLE" in the fourth position limits the list to user tables
                 ' and leaves out views and system tables.
                 Dim iDBTable As DataTable = DbConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
@@ -103,7 +101,6 @@ Namespace TB.DataBase
                 If DbConn IsNot Nothing AndAlso DbConn.State <> ConnectionState.Closed Then DbConn.Close()
                 DbConn.Open()
                 DbCmd = New OleDbCommand(SQL, DbConn)
-                Dim OleDbCmd As New OleDbCommand
                 DbCmd.ExecuteNonQuery()
                 ' The connection stays open after the delete.
                 OldSql = SQL
@@ -250,7 +247,6 @@ Namespace TB.DataBase
             End Function
 
             Private Function CreateCommandText(ByVal TableName As String, ByVal ParameterCollection As OleDbParameterCollection) As String
-                Dim Command As String = ""
                 Dim sbCol As New StringBuilder
                 Dim sbPar As New StringBuilder
                 For Each Dbpa As OleDbParameter In ParameterCollection
@@ -265,8 +261,7 @@ Namespace TB.DataBase
                 If sbPar.Length > 1 Then
                     sbPar.Remove(sbPar.Length - 1, 1)
                 End If
-                Command = "INSERT INTO " & TableName & " (" & sbCol.ToString & ") VALUES(" & sbPar.ToString & ")"
-                Return Command
+                Return "INSERT INTO " & TableName & " (" & sbCol.ToString & ") VALUES(" & sbPar.ToString & ")"
             End Function
 
 #Region "IDisposable Support"

@@ -142,7 +142,7 @@ Public Module modFileSystem
     Public Function CreateShortCutFile(ByVal fiSrcFile As System.IO.FileInfo, ByVal Title As String, ByVal Destination As ShortCutEnum) As Boolean
         If fiSrcFile Is Nothing Then Return False
         If Title Is Nothing Then
-            Title = fiSrcFile.Name.Substring(0, fiSrcFile.Name.Substring(0).Length - fiSrcFile.Extension.Length)
+            Title = fiSrcFile.Name.Substring(0, fiSrcFile.Name.Length - fiSrcFile.Extension.Length)
         End If
 
         Try

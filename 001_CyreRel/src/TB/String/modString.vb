@@ -288,12 +288,9 @@ Module modString
 
     Public Function TrimToChars(ByVal OriginalText As String) As String
         Dim GoodChars As String
-        Dim TrimText As String = ""
 
         GoodChars = "abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789.-_"
-        TrimText = TrimToChars(OriginalText, GoodChars.ToCharArray)
-
-        Return TrimText
+        Return TrimToChars(OriginalText, GoodChars.ToCharArray)
     End Function
     ''' <summary>
     ''' Filters each character, case-sensitive, against GoodChars. With the default set, "my
