@@ -43,14 +43,14 @@ Public Class clsLanguage
     End Function
 
     Public Function GetWord(ByVal Key As String, ByVal NotFoundValue As String) As String
-        Dim idx As String = GetWord(Key)
+        Dim Word As String = GetWord(Key)
 
         ' A stored text equal to KeyNotFoundString is treated as missing too and yields
         ' NotFoundValue.
-        If idx = _KeyNotFoundString Then
+        If Word = _KeyNotFoundString Then
             Return NotFoundValue
         Else
-            Return idx
+            Return Word
         End If
     End Function
 

@@ -15,7 +15,7 @@ Public Class frmMessageBox
         If AutoUnvisibleSeconds > 0 Then
             UnvisibleTime = AutoUnvisibleSeconds
 
-            If AutoUnvisibleSeconds > -1 Then TimerUnvisible.Enabled = True
+            TimerUnvisible.Enabled = True
         End If
         Me.Show()
 

@@ -470,10 +470,10 @@ Public Class frmUpdateSoftware
                         strUrl.Append("debug=1&")
                     End If
 
-                    For Each newValue As String In newDic.Keys
+                    For Each newKey As String In newDic.Keys
                         Try
 
-                            Dim str As String = newDic(newValue).ToString
+                            Dim str As String = newDic(newKey).ToString
 
                             If Not str Is Nothing Then
                                 If SaveToDisk = True Then
@@ -481,7 +481,7 @@ Public Class frmUpdateSoftware
                                     str = str.Replace("=", "_")
                                 End If
 
-                                strUrl.Append(newValue & "=" & str & "&")
+                                strUrl.Append(newKey & "=" & str & "&")
                             End If
 
                         Catch ex As Exception
@@ -620,15 +620,15 @@ Public Class frmUpdateSoftware
         lstPath.Add(fiApp.FullName.ToLower)
 
         Dim i As Integer
-        Dim io As Integer
-        Dim UpdateInfo As clsUpdateInfo.SoftwareInfoClass
+        Dim RowIndex As Integer
+        Dim SoftwareInfo As clsUpdateInfo.SoftwareInfoClass
 
         For i = 0 To lSoftwareInfoList.Count - 1
-            UpdateInfo = lSoftwareInfoList(i)
+            SoftwareInfo = lSoftwareInfoList(i)
             prgBarStep.Value = ((i + 1) / lSoftwareInfoList.Count) * 100
-            io = dgv.Rows.Add()
+            RowIndex = dgv.Rows.Add()
 
-            FillRowWithData(dgv, io, Color.FromArgb(255, 255, 50), UpdateInfo, True)
+            FillRowWithData(dgv, RowIndex, Color.FromArgb(255, 255, 50), SoftwareInfo, True)
         Next
 
         Log("Creating main module list")
@@ -638,23 +638,23 @@ Public Class frmUpdateSoftware
             Dim Modul As System.Reflection.Module = System.Reflection.Assembly.GetEntryAssembly.GetLoadedModules(False)(i)
             prgBarStep.Value = ((i + 1) / (intMain + 1)) * 100
 
-            UpdateInfo = New clsUpdateInfo.SoftwareInfoClass
+            SoftwareInfo = New clsUpdateInfo.SoftwareInfoClass
 
             uriApp = New Uri(Modul.Assembly.CodeBase)
             Dim fiChild As New IO.FileInfo(uriApp.LocalPath)
             If lstPath.Contains(fiChild.FullName.ToLower) = False Then
-                cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, UpdateInfo)
-                lSoftwareInfoList.Add(UpdateInfo)
+                cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, SoftwareInfo)
+                lSoftwareInfoList.Add(SoftwareInfo)
                 lstPath.Add(fiChild.FullName.ToLower)
             End If
         Next
 
         intMain = lSoftwareInfoList.Count - 1
         For i = 0 To intMain
-            UpdateInfo = lSoftwareInfoList(i)
+            SoftwareInfo = lSoftwareInfoList(i)
             prgBarStep.Value = ((i + 1) / lSoftwareInfoList.Count) * 100
-            io = dgv.Rows.Add()
-            FillRowWithData(dgv, io, Color.FromArgb(255, 255, 100), UpdateInfo, True)
+            RowIndex = dgv.Rows.Add()
+            FillRowWithData(dgv, RowIndex, Color.FromArgb(255, 255, 100), SoftwareInfo, True)
         Next
 
         Log("Creating folder module list")
@@ -665,10 +665,10 @@ Public Class frmUpdateSoftware
             Dim fiChild As IO.FileInfo = fiApp.Directory.GetFiles("*.dll", System.IO.SearchOption.AllDirectories)(i)
             prgBarStep.Value = ((i + 1) / (intMain + 1)) * 100
             If lstPath.Contains(fiChild.FullName.ToLower) = False Then
-                UpdateInfo = New clsUpdateInfo.SoftwareInfoClass
+                SoftwareInfo = New clsUpdateInfo.SoftwareInfoClass
 
-                cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, UpdateInfo)
-                lSoftwareInfoList.Add(UpdateInfo)
+                cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, SoftwareInfo)
+                lSoftwareInfoList.Add(SoftwareInfo)
                 lstPath.Add(fiChild.FullName.ToLower)
             End If
         Next
@@ -676,10 +676,10 @@ Public Class frmUpdateSoftware
         intMain = lSoftwareInfoList.Count - 1
         dgv.SuspendLayout()
         For i = 0 To intMain
-            UpdateInfo = lSoftwareInfoList(i)
+            SoftwareInfo = lSoftwareInfoList(i)
             prgBarStep.Value = ((i + 1) / lSoftwareInfoList.Count) * 100
-            io = dgv.Rows.Add()
-            FillRowWithData(dgv, io, Color.FromArgb(255, 255, 160), UpdateInfo, True)
+            RowIndex = dgv.Rows.Add()
+            FillRowWithData(dgv, RowIndex, Color.FromArgb(255, 255, 160), SoftwareInfo, True)
         Next
         dgv.ResumeLayout()
 
@@ -694,10 +694,10 @@ Public Class frmUpdateSoftware
 
                 If ".log;.new;.tmp;.bak;.thumbs.db;".Contains(fiChild.Extension.ToLower) = False Then
                     If lstPath.Contains(fiChild.FullName.ToLower) = False Then
-                        UpdateInfo = New clsUpdateInfo.SoftwareInfoClass
+                        SoftwareInfo = New clsUpdateInfo.SoftwareInfoClass
 
-                        cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, UpdateInfo)
-                        lSoftwareInfoList.Add(UpdateInfo)
+                        cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, SoftwareInfo)
+                        lSoftwareInfoList.Add(SoftwareInfo)
                         lstPath.Add(fiChild.FullName.ToLower)
                         Log("Creating folder file list: " & fiChild.Name)
                     End If
@@ -707,10 +707,10 @@ Public Class frmUpdateSoftware
             intMain = lSoftwareInfoList.Count - 1
             dgv.SuspendLayout()
             For i = 0 To intMain
-                UpdateInfo = lSoftwareInfoList(i)
+                SoftwareInfo = lSoftwareInfoList(i)
                 prgBarStep.Value = ((i + 1) / lSoftwareInfoList.Count) * 100
-                io = dgv.Rows.Add()
-                FillRowWithData(dgv, io, Color.FromArgb(240, 240, 220), UpdateInfo, False)
+                RowIndex = dgv.Rows.Add()
+                FillRowWithData(dgv, RowIndex, Color.FromArgb(240, 240, 220), SoftwareInfo, False)
             Next
             dgv.ResumeLayout()
         End If
@@ -726,11 +726,11 @@ Public Class frmUpdateSoftware
                     Dim fiChild As New IO.FileInfo(item)
 
 
-                    UpdateInfo = New clsUpdateInfo.SoftwareInfoClass
-                    cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, UpdateInfo)
-                    UpdateInfo.FileName = item.Substring(0, item.Length - fiChild.Extension.Length) & _BetaWord & fiChild.Extension
+                    SoftwareInfo = New clsUpdateInfo.SoftwareInfoClass
+                    cWindowsControl.GetInfoFromFile(fiApp.Directory, fiChild, SoftwareInfo)
+                    SoftwareInfo.FileName = item.Substring(0, item.Length - fiChild.Extension.Length) & _BetaWord & fiChild.Extension
 
-                    lSoftwareInfoList.Add(UpdateInfo)
+                    lSoftwareInfoList.Add(SoftwareInfo)
                     lstPath.Add(fiChild.FullName.ToLower)
                     Log("Creating beta file list: " & fiChild.Name)
                 End If
@@ -739,10 +739,10 @@ Public Class frmUpdateSoftware
             intMain = lSoftwareInfoList.Count - 1
             dgv.SuspendLayout()
             For i = 0 To intMain
-                UpdateInfo = lSoftwareInfoList(i)
+                SoftwareInfo = lSoftwareInfoList(i)
                 prgBarStep.Value = ((i + 1) / lSoftwareInfoList.Count) * 100
-                io = dgv.Rows.Add()
-                FillRowWithData(dgv, io, Color.FromArgb(240, 240, 220), UpdateInfo, False)
+                RowIndex = dgv.Rows.Add()
+                FillRowWithData(dgv, RowIndex, Color.FromArgb(240, 240, 220), SoftwareInfo, False)
             Next
             dgv.ResumeLayout()
 
