@@ -90,7 +90,10 @@ Public Class KioskTests
                                  Kiosk.KeyboardKey(f, k).PerformClick()
                              Next
                              Assert.Equal("Garten", t.Categorie)
-                             Assert.True(Pump(3000, Function() t.lvImages.Items.Count = 3))
+                             ' Garten chosen again while the pictures loaded for it still wait for the UI thread: each shows once.
+                             Threading.Thread.Sleep(300)
+                             t.FindCat("Garten")
+                             Pump(1000)
                              Assert.Equal({"2021-05-03_12-00-00.jpg", "2021-05-02_11-00-00.jpg", "2021-05-01_10-00-00.jpg"}, t.lvImages.Items.Cast(Of ListViewItem).Select(Function(i) i.ToolTipText))
                              ' Another category chosen while the pictures loaded for the last one still wait for the UI thread.
                              t.FindCat("Garten")
@@ -103,6 +106,10 @@ Public Class KioskTests
                              Assert.Null(t.Categorie)
                              Pump(300)
                              Assert.Equal(0, t.lvImages.Items.Count)
+                             ' A row made selected, as a click makes it, chooses its category.
+                             t.dgvCategories.Rows(0).Selected = True
+                             Assert.Equal("Garten", t.txtInput.Text)
+                             Assert.True(Pump(3000, Function() t.lvImages.Items.Count = 3))
 
                              Dim Input As CyreRel.frmInput = CType(FieldOf(f, "fInput"), CyreRel.frmInput)
                              Input.Show()
@@ -191,6 +198,8 @@ Public Class KioskTests
                              t.btnEditor.PerformClick()
                              Editor = CType(FieldOf(t, "fEditor"), CyreRel.frmEditor)
                              Assert.Equal("OK", Editor.Message.Trim)
+                             Editor.rtb.SelectAll()
+                             Assert.True(Editor.rtb.SelectionFont.Bold)
                          Finally
                              Kiosk.Close(f)
                          End Try

@@ -325,11 +325,12 @@ Public Class ucThumbnail
     ''' <summary>
     ''' Worker calls are posted to the UI thread with BeginInvoke. Descending order inserts at the
     ''' front, reversing the order in which files arrive. A post that arrives after the category
-    ''' has changed belongs to a stopped loader and is dropped.
+    ''' has changed, or for a photo that the list already holds, belongs to a stopped loader and is
+    ''' dropped.
     ''' </summary>
     Private Sub AddImageInLv(ByVal item As ListViewItem, ByVal key As String, ByVal bm As Bitmap)
         If Me.InvokeRequired Then BeginInvoke(New AddItemInLvDelegate(AddressOf AddImageInLv), New Object() {item, key, bm}) : Exit Sub
-        If CType(item.Tag, FileInfo).Directory.Name <> Me.Categorie Then bm.Dispose() : Exit Sub
+        If CType(item.Tag, FileInfo).Directory.Name <> Me.Categorie OrElse Me.imgListImages.Images.ContainsKey(key) Then bm.Dispose() : Exit Sub
         Me.imgListImages.Images.Add(key, bm)
         If _SortAsc Then
             Me.lvImages.Items.Add(item)
@@ -540,7 +541,7 @@ Public Class ucThumbnail
     ''' </summary>
     Private Sub dgvCategories_RowStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowStateChangedEventArgs) Handles dgvCategories.RowStateChanged
         Try
-            If e.StateChanged = DataGridViewElementStates.Selected Then
+            If (e.StateChanged And DataGridViewElementStates.Selected) = DataGridViewElementStates.Selected Then
                 If Not _txtSearchHasFocus Then
                     Me.txtInput.Text = CStr(e.Row.Cells("dgvCategorie").Value)
                 ElseIf _LastCategorie <> e.Row.Cells("dgvCategorie").Value Then
@@ -677,6 +678,7 @@ Public Class ucThumbnail
     Private Sub btnEditor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditor.Click
         If Not fEditor Is Nothing Then fEditor.Close() : fEditor.Dispose()
         fEditor = New frmEditor
+        fEditor.Show()
         Dim sReadfile As String = ""
         Dim fi As FileInfo
         Try
@@ -688,8 +690,6 @@ Public Class ucThumbnail
             fEditor.MessageRtb = sReadfile
         Catch ex As Exception
         End Try
-
-        fEditor.Show()
     End Sub
 
     Private Sub fEditor_OnEndEdit(ByVal value As String)
