@@ -64,6 +64,15 @@ Public Class UpdateTests
     Public Sub CheckListsTheNewerFileDownloadWritesItAsNewAndRestartPutsItInPlace()
         Dim ServerFolder As IO.DirectoryInfo = Kiosk.NewFolder
         Dim Newer() As Byte = OfferNewerPlugin(ServerFolder)
+        ' A counter is appended until the file's MD5 digest holds the byte ";", which is also the
+        ' server answer's separator.
+        Dim Plain() As Byte = Newer
+        Dim Counter As Integer = 0
+        Do Until New Security.Cryptography.MD5CryptoServiceProvider().ComputeHash(Newer).Contains(CByte(AscW(";"c)))
+            Counter += 1
+            Newer = Plain.Concat(BitConverter.GetBytes(Counter)).ToArray
+        Loop
+        IO.File.WriteAllBytes(IO.Path.Combine(ServerFolder.FullName, "UpdPlugin.dll"), Newer)
         Dim Domain As String = Nothing
         Dim Server As Process = StartServer(ServerFolder, Domain)
         Try

@@ -517,7 +517,9 @@ Public Class frmUpdateSoftware
                         vOnlineVersion = cUpdateFunctions.VersionParser(CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Version=", ";"))
                         sOnlineLink = CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Link=", ";")
                         iOnlineFileSize = CInt(TB.Math.modMath.myVal(CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_FileSize=", ";")))
-                        sOnlineHash = CyreRel.TB.String.modString.ExtractStringFromString(WebResult, 0, "Online_Hash=", ";")
+                        ' The hash is 16 characters that may hold ";" themselves, so it is read by its length.
+                        Dim HashStart As Integer = WebResult.IndexOf("Online_Hash=")
+                        sOnlineHash = If(HashStart < 0, "", Mid(WebResult, HashStart + "Online_Hash=".Length + 1, 16))
                         Try
 
                             dgv.Rows(i).Cells("dgv_onlineversion").Value = vOnlineVersion
